@@ -1,0 +1,51 @@
+Partial Class Form_DRANERO_BrasaNix
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem_Verife_doublon As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As ToolStripSeparator
+    Friend WithEvents OpenFileDialog_Excel As OpenFileDialog
+    Friend WithEvents SaveFileDialog_Excel As SaveFileDialog
+    Friend WithEvents SaveFileDialog_DWG As SaveFileDialog
+    Friend WithEvents ContextMenuStrip_Attriuts As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_afficher_bloc_attributs As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_ATTRIBUTS_supprimer_liste As ToolStripMenuItem
+    Friend WithEvents ContextMenuStrip_carnet_de_cables As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem_CARNET_CABLES_Afficher_bloc As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_CARNET_CABLES_Supprimer_liste As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ImporterValeursToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ImporterValeursTypeDeCâbleToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ImporterValeurs_repere_disj_ToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents TabPage_Verification As TabPage
+    Friend WithEvents ToolStripMenuItem_mise_ajour_nomenclature As ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents ToolStripButton_open_dwg As ToolStripButton
+    Friend WithEvents ToolStripDropDownButton11 As ToolStripDropDownButton
+    Friend WithEvents CarnetDeCâblesToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents AideToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator30 As ToolStripSeparator
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents CheckBox_Verif_description As CheckBox
+    Friend WithEvents CheckBox_Verif_type As CheckBox
+    Friend WithEvents CheckBox_Verif_section As CheckBox
+    Friend WithEvents ToolStrip_ouvrir_paln_verif As ToolStrip
+    Friend WithEvents ToolStripSeparator17 As ToolStripSeparator
+    Friend WithEvents OuvrirToolStripButton1 As ToolStripButton
+    Friend WithEvents ToolStrip3 As ToolStrip
+    Friend WithEvents ToolStripSeparator33 As ToolStripSeparator
+    Friend WithEvents ToolStripButton_Verification_UP As ToolStripButton
+    Friend WithEvents ToolStripButton_Verification_DOWN As ToolStripButton
+    Friend WithEvents ToolStripSeparator34 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator35 As ToolStripSeparator
+    Friend WithEvents DataGridView_Verification As DataGridView
+    Friend WithEvents Button_Verification_tenant_valider As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents DataGridView_Carnet_Cables As DataGridView
+    Friend WithEvents ComboBox_Liste_tenant As ComboBox
+    Friend WithEvents CheckBox_Attribut_Tenant As CheckBox
+    Friend WithEvents ToolStripDropDownButton9 As ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem_BARRE_DE_TACHE_Carnet_de_cables As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_BARRE_DE_TACHE_Verification As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As ToolStripSeparator
+End Class

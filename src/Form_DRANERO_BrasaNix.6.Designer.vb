@@ -1,0 +1,57 @@
+Partial Class Form_DRANERO_BrasaNix
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripMenuItem_afficher_couleur As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripButton_Visibilité_calques As System.Windows.Forms.ToolStripButton
+    Friend WithEvents Column_Aligner_Handle As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Aligner_Point_sur_laxe As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Aligner_Position_Bloc_X As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Aligner_Position_Bloc_Y As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Aligner_Position_X As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents ToolStripMenuItem_effacer_sous_etiquette As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InformationsGroupeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button_Open_DWG As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label180 As System.Windows.Forms.Label
+    Friend WithEvents Column_Axe_Point As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Axe_Distance As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Handle As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Position_X As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Position_Y As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Tenant As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Distance As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Balise_Long As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Labe100 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripDropDownButton_Création As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripMenuItem_Aligner_les_taxe As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem_propager_repere As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem_effacer_les_groupes_sans_etiquettes As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label_affichage_desactivé As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents StatusStrip_Présentations As System.Windows.Forms.StatusStrip
+    Friend WithEvents ToolStripComboBox_Liste_presentation As System.Windows.Forms.ToolStripComboBox
+    Public WithEvents ToolStripProgressBar_DWG As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents ToolStripStatusLabel_En_cours As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ImporterLesLongueursToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImporterLesPuissancesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InformationsGroupeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PropagerLesRepéresAuxSousEtiquettesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents InsérerLesCablesEntreBlocsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImporterLesLongueursTotalesSANSVérificationsDuTenantToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+End Class
