@@ -1,0 +1,7 @@
+#!/usr/bin/env bash
+# Construit le programme, les stand-ins et les tests, puis lance les tests sous Mono et Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build tests/CarnetDWG.Tests/CarnetDWG.Tests.vbproj -nologo -v q
+MONO_IOMAP=all xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+  tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none
