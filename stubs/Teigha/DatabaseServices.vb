@@ -67,11 +67,6 @@ Namespace Teigha.DatabaseServices
                 Return Db Is Nothing OrElse H = 0
             End Get
         End Property
-        Public ReadOnly Property IsErased As Boolean
-            Get
-                Return Not IsNull AndAlso Db.Objet(H).IsErased
-            End Get
-        End Property
         Public ReadOnly Property Handle As Handle
             Get
                 Return New Handle(H)
@@ -86,9 +81,6 @@ Namespace Teigha.DatabaseServices
         Public Function GetObject(mode As OpenMode) As DBObject
             If IsNull Then Throw New Teigha.Runtime.Exception("eNullObjectId")
             Return Db.Objet(H)
-        End Function
-        Public Function GetObject(mode As OpenMode, openErased As Boolean) As DBObject
-            Return GetObject(mode)
         End Function
         Public Function GetObject(mode As OpenMode, openErased As Boolean, forceOpenOnLockedLayer As Boolean) As DBObject
             Return GetObject(mode)
@@ -105,9 +97,6 @@ Namespace Teigha.DatabaseServices
         End Function
         Public Overrides Function GetHashCode() As Integer
             Return H.GetHashCode()
-        End Function
-        Public Overrides Function ToString() As String
-            Return "(" & H & ")"
         End Function
     End Structure
 
@@ -161,9 +150,6 @@ Namespace Teigha.DatabaseServices
         Public Sub New(ParamArray values As TypedValue())
             Valeurs.AddRange(values)
         End Sub
-        Public Sub Add(value As TypedValue)
-            Valeurs.Add(value)
-        End Sub
         Public Function AsArray() As TypedValue()
             Return Valeurs.ToArray()
         End Function
@@ -212,11 +198,6 @@ Namespace Teigha.DatabaseServices
         Public ReadOnly Property ObjectId As ObjectId
             Get
                 Return If(Db Is Nothing, ObjectId.Null, New ObjectId(Db, H))
-            End Get
-        End Property
-        Public ReadOnly Property OwnerId As ObjectId
-            Get
-                Return If(Owner Is Nothing, ObjectId.Null, Owner.ObjectId)
             End Get
         End Property
         Public ReadOnly Property Handle As Handle
@@ -398,14 +379,6 @@ Namespace Teigha.DatabaseServices
         Public Sub AddVertexAt(index As Integer, pt As Point2d, bulge As Double, startWidth As Double, endWidth As Double)
             _pts.Insert(index, New Point3d(pt.X, pt.Y, bulge))
         End Sub
-        Public ReadOnly Property NumberOfVertices As Integer
-            Get
-                Return _pts.Count
-            End Get
-        End Property
-        Public Function GetPoint2dAt(index As Integer) As Point2d
-            Return New Point2d(_pts(index).X, _pts(index).Y)
-        End Function
         Friend Overrides Function Etendue() As Extents3d?
             Return Extents3d.De((From p In _pts Select New Point3d(p.X, p.Y, 0)).ToArray())
         End Function
@@ -993,10 +966,6 @@ Namespace Teigha.DatabaseServices
         Public Function Contains(key As String) As Boolean
             Return Index(key) >= 0
         End Function
-        Public Function GetAt(key As String) As ObjectId
-            If Index(key) < 0 Then Throw New Teigha.Runtime.Exception("eKeyNotFound: " & key)
-            Return Items(Index(key)).ObjectId
-        End Function
         ' Adds newValue under searchKey; an object already there is erased and replaced.
         Public Function SetAt(searchKey As String, newValue As DBObject) As ObjectId
             Dim i = Index(searchKey)
@@ -1006,11 +975,6 @@ Namespace Teigha.DatabaseServices
             Db.Enregistrer(newValue)
             Return newValue.ObjectId
         End Function
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Where(Function(o) Not o.IsErased).Count()
-            End Get
-        End Property
         Public Function GetEnumerator() As IEnumerator(Of DBDictionaryEntry)
             Dim l As New List(Of DBDictionaryEntry)
             For i = 0 To Items.Count - 1
@@ -1138,9 +1102,6 @@ Namespace Teigha.DatabaseServices
     Public Class Transaction
         Inherits RXObject
         Public Function GetObject(id As ObjectId, mode As OpenMode) As DBObject
-            Return id.GetObject(mode)
-        End Function
-        Public Function GetObject(id As ObjectId, mode As OpenMode, openErased As Boolean) As DBObject
             Return id.GetObject(mode)
         End Function
         Public Function GetObject(id As ObjectId, mode As OpenMode, openErased As Boolean, forceOpenOnLockedLayer As Boolean) As DBObject
