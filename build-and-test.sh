@@ -2,6 +2,7 @@
 # Construit le programme, les stand-ins et les tests, puis lance les tests sous Mono et Xvfb.
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build tests/CarnetDWG.Tests/CarnetDWG.Tests.vbproj -nologo -v q
+dotnet build tests/CarnetDWG.Tests/CarnetDWG.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 MONO_IOMAP=all xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-  tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none
+  tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none -noshadow | tee /tmp/carnetdwg-tests.log
+awk '/Total:/ { gsub(",", ""); print $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed, " $9 " skipped" }' /tmp/carnetdwg-tests.log

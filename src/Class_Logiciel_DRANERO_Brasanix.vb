@@ -7,7 +7,7 @@ Public Class Class_Logiciel_DRANERO_Brasanix
     ''' défaut livrés avec le logiciel sont dans le sous-dossier Modeles du programme.
     ''' </summary>
     Public ReadOnly Property Path_Dossier_User As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\DRANERO-BrasaNix\"
-    Private ReadOnly Path_Dossier_Modeles As String = Application.StartupPath & "\Modeles\"
+    Private ReadOnly Path_Dossier_Modeles As String = IO.Path.GetDirectoryName(Reflection.Assembly.GetExecutingAssembly().Location) & "\Modeles\"
 
     Public ReadOnly Property Path_myplsbrasanix_ini As String
         Get

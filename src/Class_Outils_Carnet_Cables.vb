@@ -1,6 +1,7 @@
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports Teigha.Colors
+Imports Color = System.Drawing.Color
 Imports Teigha.Runtime
 Imports Microsoft.Office.Interop
 Imports System.Runtime.InteropServices

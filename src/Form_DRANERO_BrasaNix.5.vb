@@ -12,10 +12,12 @@ Partial Public Class Form_DRANERO_BrasaNix
         Dim class_ini As New Class_Fichier_Ini
         class_ini.Verification_Fichier_INI()
         My_Form_Parametre = New Form_Parametre_Carnet_cables
+        My_Form_Import_depuis_plan = New Form_Importer_depuis_plan
     End Sub
 
     Private Sub Form_DRANERO_BrasaNix_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         My_Form_Parametre.Dispose()
+        My_Form_Import_depuis_plan.Dispose()
         services.Dispose()
     End Sub
 
@@ -170,6 +172,34 @@ Partial Public Class Form_DRANERO_BrasaNix
             Bool_modification_du_dwg = True
             Update_dessin()
         End If
+    End Sub
+
+#End Region
+
+
+#Region "CARNET DE CABLES"
+
+    ''' <summary>
+    ''' Actualise le carnet de câbles depuis le dessin.
+    ''' </summary>
+    Public Sub Actualiser_Datagridview_cables()
+        Using Class_carnet As New Class_Outils_Carnet_Cables
+            Class_carnet.Creation_Carnet_cable(db, DataGridView_Carnet_Cables, False, Nothing)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Efface du dessin les étiquettes du circuit sélectionné dans TreeView_Liste : ses noeuds
+    ''' "ETIQUETTE CABLE" portent leur handle.
+    ''' </summary>
+    Public Sub effacer_circuit_etiquette_depuis_treeview(ByVal Bool_message As Boolean)
+        Using Class_teigha As New Class_DRANERO_Teigha
+            For Each Node_etiquette As TreeNode In TreeView_Liste.SelectedNode.Nodes
+                Class_teigha.Effacer_espace_object_DB_element_suivant_Handle(db, Node_etiquette.Name)
+            Next
+        End Using
+        Bool_modification_du_dwg = True
+        If Bool_message Then MsgBox("Etiquettes du circuit effacées", vbInformation, "DRANERO-BrasaNix")
     End Sub
 
 #End Region

@@ -1,4 +1,5 @@
 Imports Teigha.Colors
+Imports Color = System.Drawing.Color
 Imports Teigha.DatabaseServices
 Imports Teigha.Geometry
 Imports Teigha.GraphicsInterface

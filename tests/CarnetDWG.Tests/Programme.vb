@@ -25,6 +25,7 @@ Public Module Programme
             fil.IsBackground = True
             fil.Start()
             pret.WaitOne()
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Relais.Invoke(Sub() Application.ExitThread())
         End If
         Dim erreur As Exception = Nothing
         Relais.Invoke(Sub()
