@@ -33,6 +33,7 @@ Public Class Class_DRANERO_Teigha
             ToolStripComboBox_presentation_courante.Text = lm.CurrentLayout
             Bool_modification_du_dwg = False
         Catch ex As Teigha.Runtime.Exception
+            Arret_Teigha(hDevice, db, lm)
             MsgBox("Erreur lors de l'ouverture du fichier DWG" + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Critical, "DRANERO-BrasaNix")
         End Try
     End Sub

@@ -59,3 +59,60 @@ Public Module Programme
         Return f
     End Function
 End Module
+
+''' <summary>
+''' Outils communs des tests sur les dessins.
+''' </summary>
+Public Module Dessins
+    ''' <summary>
+    ''' Copie d'un dessin de tests/data dans un dossier temporaire propre au test.
+    ''' </summary>
+    Public Function Copie(ByVal Str_nom As String) As String
+        Dim Str_dossier As String = IO.Path.Combine(IO.Path.GetTempPath(), "CarnetDWG-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(Str_dossier)
+        Dim Str_fichier As String = IO.Path.Combine(Str_dossier, Str_nom)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", Str_nom), Str_fichier)
+        Return Str_fichier
+    End Function
+
+    ''' <summary>
+    ''' Ouvre le dessin dans la fenêtre principale comme le fait son menu Ouvrir.
+    ''' </summary>
+    Public Function Ouvrir(ByVal Str_fichier As String) As CarnetDWG.Form_DRANERO_BrasaNix
+        Dim f = Fenetre()
+        Sur_UI(Sub()
+                   f.OpenFileDialog_DWG.FileName = Str_fichier
+                   f.Ouvrir_dessin(True)
+               End Sub)
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Champ privé de la fenêtre principale (drapeaux d'état).
+    ''' </summary>
+    Public Function Champ(ByVal f As Object, ByVal Str_nom As String) As Object
+        Return f.GetType.GetField(Str_nom, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    Public Sub Changer_champ(ByVal f As Object, ByVal Str_nom As String, ByVal Valeur As Object)
+        f.GetType.GetField(Str_nom, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Valeur)
+    End Sub
+
+    ''' <summary>
+    ''' Noms des blocs posés dans l'espace objet d'un dessin lu du disque.
+    ''' </summary>
+    Public Function Blocs_poses(ByVal Str_fichier As String) As List(Of String)
+        Dim Liste As New List(Of String)
+        Using db As New Teigha.DatabaseServices.Database(False, True)
+            db.ReadDwgFile(Str_fichier, Teigha.DatabaseServices.FileOpenMode.OpenForReadAndAllShare, False, "")
+            Using Trans = db.TransactionManager.StartTransaction
+                Dim BTR As Teigha.DatabaseServices.BlockTableRecord = Trans.GetObject(db.CurrentSpaceId, Teigha.DatabaseServices.OpenMode.ForRead)
+                For Each Id As Teigha.DatabaseServices.ObjectId In BTR
+                    Dim Objet = Trans.GetObject(Id, Teigha.DatabaseServices.OpenMode.ForRead)
+                    If TypeOf Objet Is Teigha.DatabaseServices.BlockReference Then Liste.Add(CType(Objet, Teigha.DatabaseServices.BlockReference).Name)
+                Next
+            End Using
+        End Using
+        Return Liste
+    End Function
+End Module
