@@ -4,5 +4,5 @@ set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build tests/CarnetDWG.Tests/CarnetDWG.Tests.vbproj -nologo -v q -clp:ErrorsOnly
 MONO_IOMAP=all xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-  tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none -noshadow | tee /tmp/carnetdwg-tests.log
-awk '/Total:/ { gsub(",", ""); print $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed, " $9 " skipped" }' /tmp/carnetdwg-tests.log
+  tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none -noshadow | tee tests/CarnetDWG.Tests/bin/resultats.log
+awk '/Total:/ { gsub(",", ""); print $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed, " $9 " skipped" }' tests/CarnetDWG.Tests/bin/resultats.log
