@@ -10,4 +10,43 @@ Public Class DemarrageTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Les_parametres_enregistres_sont_relus()
+        Dim Str_ini = New CarnetDWG.Class_Logiciel_DRANERO_Brasanix().Path_myplsbrasanix_ini
+        Dim Str_sauvegarde = IO.File.ReadAllText(Str_ini)
+        Try
+            Sur_UI(Sub()
+                       Using Parametres As New CarnetDWG.Form_Parametre_Carnet_cables
+                           Parametres.Show()
+                           Parametres.TextBox_Bloc_Sous_Repere.Text = "MON_SOUS_REPERE"
+                           Parametres.NumericUpDown_Largeur_etiquette.Value = 12.5D
+                           Parametres.DataGridView_Liste_variable.Rows.Add("REP", "MON_BLOC", "Repère", "Repère câble")
+                           Parametres.OK_Button.PerformClick()
+                       End Using
+                       Using Relu As New CarnetDWG.Form_Parametre_Carnet_cables
+                           Assert.Equal("MON_SOUS_REPERE", Relu.TextBox_Bloc_Sous_Repere.Text)
+                           Assert.Equal(12.5D, Relu.NumericUpDown_Largeur_etiquette.Value)
+                           Assert.Equal(1, Relu.DataGridView_Liste_variable.RowCount)
+                           Assert.Equal("Repère câble", Relu.DataGridView_Liste_variable.Item("Column_Liste", 0).Value)
+                       End Using
+                   End Sub)
+        Finally
+            IO.File.WriteAllText(Str_ini, Str_sauvegarde)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Un_fichier_ini_illisible_est_remplace_par_celui_du_logiciel()
+        Dim Str_ini = New CarnetDWG.Class_Logiciel_DRANERO_Brasanix().Path_myplsbrasanix_ini
+        Dim Str_sauvegarde = IO.File.ReadAllText(Str_ini)
+        Try
+            IO.File.WriteAllText(Str_ini, "<DRANERO>")
+            Dim class_ini As New CarnetDWG.Class_Fichier_Ini
+            class_ini.Verification_Fichier_INI()
+            Assert.Equal("DRANERO_Repere_cable_T", class_ini.Function_Read_Valeur_Fichier_INI_XML("PARAMETRES-CARNET-CABLES", "TextBox_Nom_bloc_etiquette"))
+        Finally
+            IO.File.WriteAllText(Str_ini, Str_sauvegarde)
+        End Try
+    End Sub
+
 End Class
