@@ -436,10 +436,10 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
       oSheet.Cells(2, 7).Value = Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-NOM")
       oSheet.Cells(2, 8).Value = Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-ADRESSE")
       oSheet.Cells(2, 9).Value = Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-VILLE")
-      oSheet.Cells(2, 9).Value = Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-CONTACT")
+      oSheet.Cells(2, 10).Value = Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-CONTACT")
 
       ' Date
-      oSheet.Cells(2, 10).Value = Str_Titre
+      oSheet.Cells(2, 11).Value = Str_Titre
       ' Logo placement is the same as in the other exports.
       oSheet.Shapes.AddPicture(Class_FichierIni.Function_Read_Valeur_Fichier_INI_XML("SOCIETE", "INFO-LOGO"), Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoCTrue, 20, 20, 350, 62)
 
@@ -459,10 +459,10 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
 
          oSheet.Cells(2 + i, 7).Value = "'" & MyDatagridview.Item("Column_Section", i).Value
          ' Column 10 gets the numeric part of the power, and column 11 gets what is left once that
-         ' text is removed. Example: "3.5kW" gives 3.5 and kW.
+         ' text is removed. Example: "3.5kW" or "3,5kW" gives 3.5 and kW.
          Dim Str_puissance_numeric As String = Valeur_numeric_puissance(MyDatagridview.Item("Column_Puissance", i).Value)
          oSheet.Cells(2 + i, 10).Value = Str_puissance_numeric
-         oSheet.Cells(2 + i, 11).Value = Replace(MyDatagridview.Item("Column_Puissance", i).Value, Str_puissance_numeric, "")
+         oSheet.Cells(2 + i, 11).Value = Replace(Replace(MyDatagridview.Item("Column_Puissance", i).Value, ",", "."), Str_puissance_numeric, "")
          ' # characters are dropped from the description.
          oSheet.Cells(2 + i, 8).Value = "'" & Replace(MyDatagridview.Item("Column_Description", i).Value, "#", "")
       Next

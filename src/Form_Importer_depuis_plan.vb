@@ -31,8 +31,8 @@ Public Class Form_Importer_depuis_plan
     End Sub
 
     ''' <summary>
-    ''' Cells are copied by column index, so the target grid needs at least as many columns in the
-    ''' same order. BackColor is copied so the duplicate marking carries over.
+    ''' Cells are copied by column name, so the target grid needs every column of this grid, in any
+    ''' order. BackColor is copied so the duplicate marking carries over.
     ''' </summary>
     Public Sub Exporter_du_form_verif_datagridview(ByRef Datagridview_modele As DataGridView)
         Dim nombre_de_ligne_verif As Integer
@@ -46,8 +46,10 @@ Public Class Form_Importer_depuis_plan
             Datagridview_modele.Rows.Add()
             nombre_de_colonne_verif = Me.DataGridView_Carnet_Cables.ColumnCount - 1
             For j = 0 To nombre_de_colonne_verif
-                Datagridview_modele.Item(j, i).Value = Me.DataGridView_Carnet_Cables.Item(j, i).Value
-                Datagridview_modele.Item(j, i).Style.BackColor = Me.DataGridView_Carnet_Cables.Item(j, i).Style.BackColor
+                ' Names compared without case, as WinForms does (Mono compares them exactly).
+                Dim Colonne = Datagridview_modele.Columns.Cast(Of DataGridViewColumn).First(Function(c) StrComp(c.Name, Me.DataGridView_Carnet_Cables.Columns(j).Name, CompareMethod.Text) = 0)
+                Datagridview_modele.Item(Colonne.Index, i).Value = Me.DataGridView_Carnet_Cables.Item(j, i).Value
+                Datagridview_modele.Item(Colonne.Index, i).Style.BackColor = Me.DataGridView_Carnet_Cables.Item(j, i).Style.BackColor
             Next
         Next
 

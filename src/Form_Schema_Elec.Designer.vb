@@ -287,7 +287,7 @@ Partial Class Form_Schema_Elec
         Me.TYPE_PROTECTION.DisplayStyleForCurrentCellOnly = True
         Me.TYPE_PROTECTION.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.TYPE_PROTECTION.HeaderText = "Types de Protection"
-        Me.TYPE_PROTECTION.Items.AddRange(New Object() {"", "Mono", "Tétra", "Tri", "Uni+Neutre"})
+        Me.TYPE_PROTECTION.Items.AddRange(New Object() {"", "Mono", "Tétra", "Tri", "Tri TNC-TNS", "Uni+Neutre", "Unifilaire"})
         Me.TYPE_PROTECTION.MinimumWidth = 150
         Me.TYPE_PROTECTION.Name = "TYPE_PROTECTION"
         Me.TYPE_PROTECTION.Sorted = True
