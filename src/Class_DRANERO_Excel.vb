@@ -609,8 +609,8 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
 
          ' The file is named after the block, so rows with the same block name reuse one path.
          ' Each file is deleted once its picture has been inserted.
-         Dim Str_adresse_folder As String = Path.GetDirectoryName(SaveFileDialog_Excel.FileName) & "\Temp_DRANERO\" & DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg"
-         Dim Bitmap_img As Bitmap = DataGridView_Nomenclature.Item("Column_Image", i).Value
+         Dim Str_adresse_folder As String = Path.Combine(Path.GetDirectoryName(SaveFileDialog_Excel.FileName), "Temp_DRANERO", DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value & ".jpg")
+         Dim Bitmap_img As Bitmap = DataGridView_Nomenclature.Item("Column_IMAGE", i).Value
          Bitmap_img.Save(Str_adresse_folder, Drawing.Imaging.ImageFormat.Jpeg)
 
          If File.Exists(Str_adresse_folder) Then
@@ -625,7 +625,7 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
          ' beside its name.
          oSheet.Cells(11 + i, 1).Value = DataGridView_Nomenclature.Item("Column_Nom_Bloc", i).Value
          oSheet.Cells(11 + i, 2).Value = DataGridView_Nomenclature.Item("Column_Nomenclature_Description_Visible", i).Value
-         oSheet.Cells(11 + i, 3).Value = DataGridView_Nomenclature.Item("FABRICANT", i).Value
+         oSheet.Cells(11 + i, 3).Value = DataGridView_Nomenclature.Item("Fabricant", i).Value
          oSheet.Cells(11 + i, 4).Value = DataGridView_Nomenclature.Item("REFERENCE", i).Value
          oSheet.Cells(11 + i, 5).Value = DataGridView_Nomenclature.Item("Column_Quantité", i).Value
          File.Delete(Str_adresse_folder)

@@ -64,7 +64,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
             Form_DRANERO_BrasaNix.Progress_Bar_UP()
             Bloc_cotation_couleur_en_du_bloc(db, Form_Selectionner_blocs.CheckedListBox_liste_bloc)
 
-            MsgBox("Modifications des couleurs des textes effectuées", MsgBoxStyle.Information, "DRANERO BrasaNix")
+            MsgBox("Modifications des couleurs des cotations effectuées", MsgBoxStyle.Information, "DRANERO BrasaNix")
         End If
 
     End Sub
@@ -775,7 +775,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
         Str_nom_visiblite_bloc = Mid(Str_nom_visiblite_bloc, 1, Str_nom_visiblite_bloc.Length - 1)
 
         Using props As DynamicBlockReferencePropertyCollection = BRef_Description.DynamicBlockReferencePropertyCollection
-            For int_i As Integer = 0 To props.Count
+            For int_i As Integer = 0 To props.Count - 1
                 If props.Item(int_i).PropertyTypeCode.ToString = "1" Then
                     props.Item(int_i).Value = Str_nom_visiblite_bloc
                     Exit For
@@ -792,7 +792,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
         Str_nom_visiblite_bloc = Mid(Str_nom_visiblite_bloc, 1, Str_nom_visiblite_bloc.Length - 1)
 
         Using props As DynamicBlockReferencePropertyCollection = BRef_Description.DynamicBlockReferencePropertyCollection
-            For int_i As Integer = 0 To props.Count
+            For int_i As Integer = 0 To props.Count - 1
                 If props.Item(int_i).PropertyTypeCode.ToString = "1" Then
                     ' Récupère les valeurs autorisées
                     Dim allowedValues As Object = props.Item(int_i).GetAllowedValues()
@@ -1098,7 +1098,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                         If attRef.TextString <> "" Then
                             Try
 
-                                Dim Db_att_value As Double = Convert.ToDouble(Replace(attRef.TextString, ".", ","))
+                                Dim Db_att_value As Double = Convert.ToDouble(Replace(attRef.TextString, ",", "."), Globalization.CultureInfo.InvariantCulture)
                                 Db_att_value = Math.Round(Db_att_value, 2)
                                 DataGridView_Nomenclature.Item("Column_Quantité_Attribut", int_row_en_cours).Value += Db_att_value
                             Catch
@@ -2305,10 +2305,10 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
 
     Private Sub Analyser_les_descriptions_pour_creer_les_colonnes(ByRef DataGridView_Nomenclature As DataGridView)
         Try
-            ' Removes columns from the end until 14 remain. The loop bound is fixed when the loop
-            ' starts. Extra columns from an earlier run are dropped before being rebuilt from the
-            ' descriptions.
-            For int_ii As Integer = 14 To DataGridView_Nomenclature.Columns.Count - 1
+            ' Removes columns from the end until the 13 designer columns remain. The loop bound is
+            ' fixed when the loop starts. Extra columns from an earlier run are dropped before being
+            ' rebuilt from the descriptions.
+            For int_ii As Integer = 13 To DataGridView_Nomenclature.Columns.Count - 1
                 DataGridView_Nomenclature.Columns.RemoveAt(DataGridView_Nomenclature.Columns.Count - 1)
             Next
 
@@ -2575,7 +2575,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
             Using AcDRANERO As New Class_DRANERO_Teigha
                 Form_DRANERO_BrasaNix.Update_dessin()
 
-                AcDRANERO.Inserer_image__bloc_HDEVICE(DataGridView_Nomenclature.Item("Column_Image", int_i).Value, hdevice, db, Panel1, str_nom_bloc1, True, str_nom_bloc2, DataGridView_Nomenclature)
+                AcDRANERO.Inserer_image__bloc_HDEVICE(DataGridView_Nomenclature.Item("Column_IMAGE", int_i).Value, hdevice, db, Panel1, str_nom_bloc1, True, str_nom_bloc2, DataGridView_Nomenclature)
             End Using
 
             Form_DRANERO_BrasaNix.Progress_Bar_UP()
@@ -2999,10 +2999,10 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                         End Using
                                         attRef.AdjustAlignment(db)
                                     ElseIf attRef.Tag = "FABRICANT" Then
-                                        ' A missing FABRICANT or REFERENCE column makes Item
+                                        ' A missing Fabricant or REFERENCE column makes Item
                                         ' throw. The row is then abandoned with its description
                                         ' block already placed and no symbol drawn.
-                                        attRef.TextString = DataGridView_Nomenclature.Item("FABRICANT", int_i).Value
+                                        attRef.TextString = DataGridView_Nomenclature.Item("Fabricant", int_i).Value
                                         attRef.AdjustAlignment(db)
                                     ElseIf attRef.Tag = "REFERENCE" Then
                                         attRef.TextString = DataGridView_Nomenclature.Item("REFERENCE", int_i).Value

@@ -92,6 +92,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                     DRANERO_nomenclature.Création_Nomenclature(db, DataGridView_Nomenclature, True, True, Form_Select_Layer.CheckedListBox1, ToolStripMenuItem_importer_seuelement_bloc_visible.Checked)
                 End Using
                 Bool_importation_nomenclature = False
+                bool_image_crée = False
                 Arret_Progress_bar()
             End If
         End If
@@ -141,7 +142,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                             If bool_image_crée = False Then
                                 Dim retour As MsgBoxResult
                                 retour = Proposer_Enregistrement()
-                                If retour = MsgBoxResult.Cancel Then Exit Sub
+                                If retour = MsgBoxResult.Cancel Then Arret_Progress_bar() : Exit Sub
                                 Mise_a_jour_image_datagridview()
                             End If
 
@@ -281,10 +282,10 @@ Partial Public Class Form_DRANERO_BrasaNix
     Private Sub ToolStripMenuItem_NOMENCLATURE_creer_dwg_Nomenclature_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_NOMENCLATURE_creer_dwg_Nomenclature.Click
         If Bool_Open_dwg Then
             If ToolStripMenuItem_NOVA.Checked = False Then
-                Active_Progress_bar()
                 Dim retour As MsgBoxResult
                 retour = Proposer_Enregistrement()
                 If retour = MsgBoxResult.Cancel Then Exit Sub
+                Active_Progress_bar()
                 Dim DG_bloc As New Class_DRANERO_Nomenclature
                 ' The boolean after the grid is True, which makes this a bill-of-materials
                 ' drawing.
@@ -432,7 +433,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     Private Sub AfficherBlocToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AfficherBlocToolStripMenuItem.Click
         ' Only a single selected cell is accepted; its row gives the block name and its visibility
         ' state.
-        If DataGridView_Nomenclature.SelectedCells.Count < 2 Then
+        If DataGridView_Nomenclature.SelectedCells.Count = 1 Then
             If ToolStripComboBox_Liste_presentation.Text <> "Model" Then
                 ToolStripComboBox_Liste_presentation.Text = "Model"
             End If

@@ -444,7 +444,16 @@ Namespace Teigha.DatabaseServices
 
     Public Class DBText
         Inherits Entity
-        Public Property TextString As String = ""
+        Private _texte As String = ""
+        ' Nothing gives an empty text.
+        Public Property TextString As String
+            Get
+                Return _texte
+            End Get
+            Set(value As String)
+                _texte = If(value, "")
+            End Set
+        End Property
         Public Property Position As Point3d
         Public Property Height As Double = 2.5
 
