@@ -4,11 +4,13 @@ Partial Public Class Form_DRANERO_BrasaNix
 #Region "DEMARRAGE"
 
     ''' <summary>
-    ''' Démarrage : Teigha avant toute base de données, vérification du fichier INI, puis les
-    ''' fenêtres que les classes lisent.
+    ''' Démarrage : Teigha avant toute base de données, fichiers par défaut qui manquent dans le
+    ''' dossier de l'utilisateur, vérification du fichier INI, puis les fenêtres que les classes lisent.
     ''' </summary>
     Private Sub Form_DRANERO_BrasaNix_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         services = New Teigha.Runtime.Services
+        Myclass_logiciel = New Class_Logiciel_DRANERO_Brasanix
+        Myclass_logiciel.Verification_Dossier_User()
         Dim class_ini As New Class_Fichier_Ini
         class_ini.Verification_Fichier_INI()
         My_Form_Parametre = New Form_Parametre_Carnet_cables
