@@ -83,14 +83,16 @@ Public Class Class_Outils_Carnet_Cables
     End Sub
 
     'Fonction qui permet d'importer le carnet de cables du dwg actif pour le vérifier
-    Public Sub Importation_Carnet_Cables_pour_verification(ByRef Datagridview_Verification As DataGridView, ByRef Datagridview_Carnet_cables As DataGridView, ByRef ComboBox_Liste_tenant As ComboBox, ByRef DB_SCHEMA As Database, Bool_Verif_description As Boolean, Bool_Verif_section As Boolean, Bool_Verif_type_cable As Boolean, Bool_Verif_Puissance As Boolean, Bool_Verif_Longueur As Boolean, Bool_Verif_Commentaire As Boolean, bool_Creation As Boolean, bool_verif_tenant As Boolean, Bool_Verif_repere_disjoncteur As Boolean)
+    Public Sub Importation_Carnet_Cables_pour_verification(ByRef Datagridview_Verification As DataGridView, ByRef Datagridview_Carnet_cables As DataGridView, ByRef ComboBox_Liste_tenant As ComboBox, ByRef DB_SCHEMA As Database, Bool_Verif_description As Boolean, Bool_Verif_section As Boolean, Bool_Verif_type_cable As Boolean, Bool_Verif_Puissance As Boolean, Bool_Verif_Longueur As Boolean, Bool_Verif_Commentaire As Boolean, bool_Creation As Boolean, bool_verif_tenant As Boolean, Bool_Verif_repere_disjoncteur As Boolean, Optional Bool_sans_repere_vide As Boolean = True)
 
-        ' The drawing's blocks are loaded into the verification grid, skipping blocks with an
-        ' empty cable mark. Rows are added to whatever that grid already holds, and nothing here
-        ' clears it.
-        Using Class_Outils_Carnet_Cables_creation As New Class_Outils_Carnet_Cables
-            Class_Outils_Carnet_Cables_creation.Creation_Carnet_cable(DB_SCHEMA, Datagridview_Verification, False, Nothing, True)
-        End Using
+        ' With bool_Creation the drawing's blocks are loaded into the verification grid, skipping
+        ' blocks with an empty cable mark if asked; without it only the checks are run again. Rows
+        ' are added to whatever that grid already holds, and nothing here clears it.
+        If bool_Creation Then
+            Using Class_Outils_Carnet_Cables_creation As New Class_Outils_Carnet_Cables
+                Class_Outils_Carnet_Cables_creation.Creation_Carnet_cable(DB_SCHEMA, Datagridview_Verification, False, Nothing, Bool_sans_repere_vide)
+            End Using
+        End If
         'Ajouter la liste des tenant
         For i = 0 To Datagridview_Carnet_cables.RowCount - 1
             Form_DRANERO_BrasaNix.Progress_Bar_UP()
@@ -1581,8 +1583,8 @@ Exit_loop:
                                 DataGridView_Carnet_Cables.Item("Column_Armoire", index).Style.BackColor = Color.White
                                 DataGridView_Carnet_Cables.Item("Column_Armoire", index).Value = Str_Repere_verification
                             ElseIf Str_Liste_dranero = "Repère Disjoncteur" Then
-                                DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", index).Style.BackColor = Color.White
-                                DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", index).Value = Str_Repere_verification
+                                DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", index).Style.BackColor = Color.White
+                                DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", index).Value = Str_Repere_verification
                             ElseIf Str_Liste_dranero = "Description" Then
                                 DataGridView_Carnet_Cables.Item("Column_Description", index).Style.BackColor = Color.White
                                 ' The first description line is put in front of what the cell
@@ -1660,6 +1662,8 @@ Exit_loop:
 
         Dim bool_trouver As Boolean = False
         For j = 0 To Datagridview_modele.RowCount - 1
+            ' Reference rows hidden by the tenant filter are left out.
+            If Not Datagridview_modele.Rows(j).Visible Then Continue For
 
             Dim Str_Reperage_modele As String = Datagridview_modele.Item("Column_Reperer", j).Value
             Dim Str_tenant_modele As String = Datagridview_modele.Item("Column_Armoire", j).Value
@@ -1761,6 +1765,8 @@ Exit_loop:
 
             Dim bool_trouver As Boolean = False
             For j = 0 To Datagridview_modele.RowCount - 1
+                ' Reference rows hidden by the tenant filter are left out.
+                If Not Datagridview_modele.Rows(j).Visible Then Continue For
 
                 Dim Str_Reperage_modele As String = Datagridview_modele.Item("Column_Reperer", j).Value
                 Dim Str_tenant_modele As String = Datagridview_modele.Item("Column_Armoire", j).Value
@@ -1819,8 +1825,8 @@ Exit_loop:
 
                     'Vérifier la présence du disjoncteur
                     If Bool_Verifier_disjoncteur_repere Then
-                        Dim Str_disjoncteur_verif As String = Datagridview_a_verifier.Item("Column_REPERE_DISJONCTEUR", i).Value
-                        Dim Str_disjoncteur_modele As String = Datagridview_modele.Item("Column_REPERE_DISJONCTEUR", j).Value
+                        Dim Str_disjoncteur_verif As String = Datagridview_a_verifier.Item("Column_Repere_disjoncteur", i).Value
+                        Dim Str_disjoncteur_modele As String = Datagridview_modele.Item("Column_Repere_disjoncteur", j).Value
                         If Str_disjoncteur_verif = Nothing Then
                             Str_disjoncteur_verif = ""
                         End If
@@ -1832,7 +1838,7 @@ Exit_loop:
                             ' LightCoral set by the section or power checks. A later length or
                             ' type mismatch sets LightCoral again.
                             Datagridview_a_verifier.Item("Column_Vérification", i).Style.BackColor = Color.Coral
-                            Datagridview_a_verifier.Item("Column_Vérification", i).Value = Datagridview_a_verifier.Item("Column_Vérification", i).Value & " Erreur Repére : " & Datagridview_modele.Item("Column_REPERE_DISJONCTEUR", j).Value
+                            Datagridview_a_verifier.Item("Column_Vérification", i).Value = Datagridview_a_verifier.Item("Column_Vérification", i).Value & " Erreur Repére : " & Datagridview_modele.Item("Column_Repere_disjoncteur", j).Value
                         End If
                     End If
                     'Vérifier La longueur
@@ -2004,7 +2010,7 @@ Exit_loop:
                             ElseIf Str_Liste_dranero = "Type de câble" Then
                                 CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Type", Int_row).Value
                             ElseIf Str_Liste_dranero = "Repère Disjoncteur" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", Int_row).Value
+                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", Int_row).Value
                             ElseIf Str_Liste_dranero = "Tenant" Then
                                 CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Armoire", Int_row).Value
                             ElseIf Str_Liste_dranero = "Description" Then

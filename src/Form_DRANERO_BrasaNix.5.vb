@@ -16,6 +16,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     End Sub
 
     Private Sub Form_DRANERO_BrasaNix_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        Fermer_plan_verification()
         My_Form_Parametre.Dispose()
         My_Form_Import_depuis_plan.Dispose()
         services.Dispose()
@@ -85,6 +86,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' sans ses références externes.
     ''' </summary>
     Public Sub Ouvrir_dessin(ByVal Bool_Avec_XREF As Boolean)
+        Fermer_plan_verification()
         Using Class_teigha As New Class_DRANERO_Teigha
             Class_teigha.Open_DWG(db, hDevice, lm, ToolStripComboBox_Liste_presentation, panel1, OpenFileDialog_DWG.FileName, Bool_modification_du_dwg, ToolStripComboBox_Liste_presentation, Bool_Avec_XREF, False)
         End Using
