@@ -46,10 +46,8 @@ Public Class Form_Importer_depuis_plan
             Datagridview_modele.Rows.Add()
             nombre_de_colonne_verif = Me.DataGridView_Carnet_Cables.ColumnCount - 1
             For j = 0 To nombre_de_colonne_verif
-                ' Names compared without case, as WinForms does (Mono compares them exactly).
-                Dim Colonne = Datagridview_modele.Columns.Cast(Of DataGridViewColumn).First(Function(c) StrComp(c.Name, Me.DataGridView_Carnet_Cables.Columns(j).Name, CompareMethod.Text) = 0)
-                Datagridview_modele.Item(Colonne.Index, i).Value = Me.DataGridView_Carnet_Cables.Item(j, i).Value
-                Datagridview_modele.Item(Colonne.Index, i).Style.BackColor = Me.DataGridView_Carnet_Cables.Item(j, i).Style.BackColor
+                Datagridview_modele.Item(Me.DataGridView_Carnet_Cables.Columns(j).Name, i).Value = Me.DataGridView_Carnet_Cables.Item(j, i).Value
+                Datagridview_modele.Item(Me.DataGridView_Carnet_Cables.Columns(j).Name, i).Style.BackColor = Me.DataGridView_Carnet_Cables.Item(j, i).Style.BackColor
             Next
         Next
 

@@ -103,7 +103,7 @@ Public Class SchemaTests
                    Import.Exporter_du_form_verif_datagridview(f.DataGridView_Carnet_Cables)
                    Dim Carnet = f.DataGridView_Carnet_Cables
                    Assert.Equal(1, Carnet.RowCount)
-                   For Each c In {"Column_Handel", "Column_Reperer", "Column_Section", "Column_COMMENTAIRE", "Column_X", "Column_Calque"}
+                   For Each c In {"Column_Handel", "Column_Reperer", "Column_Section", "Column_Commentaire", "Column_X", "Column_Calque"}
                        Assert.Equal(c.ToUpper, Carnet(c, 0).Value)
                    Next
                    Assert.Equal(Color.LightCoral, Carnet("Column_Reperer", 0).Style.BackColor)
