@@ -354,7 +354,8 @@ Public Class Class_Insertion_cables
     ''' <summary>
     ''' Inserts the block chosen in the form at every block of the named group whose definition
     ''' accepts a sub-label. Before that, the layer and color of the group's main block are copied
-    ''' into the form. Requires a circuit label already in the group. Always returns True.
+    ''' into the form. Requires a circuit label already in the group and none of these blocks yet,
+    ''' so a group receives its sub-labels once. Always returns True.
     ''' </summary>
     Public Function Inserer_les_sous_etiquettes(ByRef db As Database, ByRef DataGridView_Axe As DataGridView, ByRef str_Nom_groupe As String, ByRef My_fomr_inserer_bloc As Form_Inserer_Bloc, Bool_afficher_message As Boolean) As Boolean
         Dim bool_groupe_present As Boolean = True
@@ -362,6 +363,10 @@ Public Class Class_Insertion_cables
         If Bool_verifier_si_etiquette_dans_groupe(db, str_Nom_groupe) = False Then
             If Bool_afficher_message Then
                 MsgBox("Merci d'insérer une etiquette principal avant d'insérer une sous-etiquette")
+            End If
+        ElseIf Bool_verifier_si_sous_etiquette_dans_groupe(db, str_Nom_groupe, My_fomr_inserer_bloc.ComboBox_Bloc.Text) = True Then
+            If Bool_afficher_message Then
+                MsgBox("Sous-etiquettes déja présentes dans ce groupe")
             End If
         Else
             Dim str_handle_bloc As String = ""
@@ -518,7 +523,7 @@ Public Class Class_Insertion_cables
 
         'Calcule la longeur de toutes les balises
         For i = 0 To DataGridView_Balise.Rows.Count - 1
-            DataGridView_Balise.Item("Column_Balise_LONG", i).Value = Convert.ToDouble(123456789)
+            DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(123456789)
         Next
 
         Dim int_longueur As Integer = 0
@@ -552,30 +557,28 @@ Public Class Class_Insertion_cables
                         Dim int_xpx As Double = int_x1 - int_xp
                         Dim int_ypy As Double = int_y1 - int_yp
                         ' caclul et ajouter la ongueur
-                        DataGridView_Balise.Item("Column_Balise_LONG", i).Value = Convert.ToDouble(Math.Abs(int_xpx) + Math.Abs(int_ypy))
+                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(Math.Abs(int_xpx) + Math.Abs(int_ypy))
                     Else
-                        DataGridView_Balise.Item("Column_Balise_LONG", i).Value = Convert.ToDouble(123456789)
+                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(123456789)
                     End If
                 End If
 
 
             Next
             Try
-                DataGridView_Balise.Sort(DataGridView_Balise.Columns("Column_Balise_LONG"), ListSortDirection.Ascending)
+                DataGridView_Balise.Sort(DataGridView_Balise.Columns("Column_Balise_Long"), ListSortDirection.Ascending)
 
             Catch runEx As Exception
-                Dim str As String = "Erreur"
-                int_longueur = str
                 Return int_longueur
             End Try
 
             'treie les distamces dans ordre ascendant
 
-            If Not DataGridView_Balise.Item("Column_Balise_LONG", 0).Value = "123456789" Then
+            If Not DataGridView_Balise.Item("Column_Balise_Long", 0).Value = "123456789" Then
                 ' The distance is scaled, then rounded to a whole number by the Integer
                 ' assignment. Example: 90 with a scale text of "20" gives 4.5, stored as 4 (halves
                 ' round to even).
-                int_longueur = DataGridView_Balise.Item("Column_Balise_LONG", 0).Value / Form_DRANERO_BrasaNix.TextBox_Echelle.Text
+                int_longueur = DataGridView_Balise.Item("Column_Balise_Long", 0).Value / Form_DRANERO_BrasaNix.TextBox_Echelle.Text
                 Double_long_balise = CType(DataGridView_Balise.Item("Column_Balise_Distance", 0).Value, Double)
             End If
         End If
@@ -787,7 +790,7 @@ Public Class Class_Insertion_cables
     ''' Joins the text children, each followed by " /// ". It reads the children of
     ''' TreeView_Liste.SelectedNode but counts those of My_Nodes, so both must be the same node.
     ''' </summary>
-    Private Function Completer_les_informations_par_defaut_TEXTE(ByRef TreeView_Liste As TreeView, My_Nodes As TreeNode) As String
+    Public Function Completer_les_informations_par_defaut_TEXTE(ByRef TreeView_Liste As TreeView, My_Nodes As TreeNode) As String
 
         Dim Str_Info As String = ""
         For i = 0 To My_Nodes.Nodes.Count - 1
@@ -1052,10 +1055,10 @@ Public Class Class_Insertion_cables
                                                             ' under a comma-decimal culture gives 4.
                                                             str_hauteur = Replace(str_hauteur, ".", ",")
                                                             str_hauteur = Replace(str_hauteur, " ", "")
-                                                            str_hauteur = Replace(str_hauteur, "m", "")
-                                                            str_hauteur = Replace(str_hauteur, "M", "")
                                                             str_hauteur = Replace(str_hauteur, "cm", "")
                                                             str_hauteur = Replace(str_hauteur, "CM", "")
+                                                            str_hauteur = Replace(str_hauteur, "m", "")
+                                                            str_hauteur = Replace(str_hauteur, "M", "")
                                                             Int_hauteur_batiment = str_hauteur
 
                                                         End If
@@ -1516,7 +1519,8 @@ Public Class Class_Insertion_cables
 
     End Function
     ''' <summary>
-    ''' True when the named group contains a DRANERO_CABLE reference.
+    ''' True when the named group contains a DRANERO_CABLE reference or a polyline, the form an
+    ''' inserted cable takes once exploded.
     ''' </summary>
     Public Function Bool_verifier_si_cable_dans_groupe(ByRef db As Database, Str_Name_groupe As String) As Boolean
         Bool_verifier_si_cable_dans_groupe = False
@@ -1725,7 +1729,7 @@ Public Class Class_Insertion_cables
         Return bool_reussie
     End Function
     ''' <summary>
-    ''' Same test as Verifier_si_bloc_sous_etiquette, against DRANERO_CABLE.
+    ''' Same test as Verifier_si_bloc_sous_etiquette, against DRANERO_CABLE; a polyline also counts.
     ''' </summary>
     Private Function Verifier_si_bloc_CABLE(ByRef db As Database, Str_Handle_bloc_dans_groupe As String) As Boolean
         Dim bool_reussie As Boolean = False
@@ -1742,6 +1746,7 @@ Public Class Class_Insertion_cables
                                     Using Ent As DBObject = Trans.GetObject(objId, OpenMode.ForRead, False, True)
                                         'VERIFIER SI LE BLOC EST CELUI DANS LE GROUPE
                                         If Ent.Handle.ToString = Str_Handle_bloc_dans_groupe Then
+                                            If Ent.GetType.ToString = "Teigha.DatabaseServices.Polyline" Then bool_reussie = True
                                             'VERIFIER SI LE BLOC EST UN BLOC REFERENCE
                                             If Ent.GetType.ToString = "Teigha.DatabaseServices.BlockReference" Then
                                                 'VERIFIER SI NON DYNAMIQUE
@@ -2042,11 +2047,11 @@ Public Class Class_Insertion_cables
                                                     If str_nom = Str_Nom_bloc_a_creer_un_groupe Then
                                                         Dim Nom_du_group As String = Ent.Handle.ToString
                                                         Dim i As Integer = 0
-                                                        ' While the name is taken, "1" is appended again,
-                                                        ' since i never changes. Example: handle 3F becomes
-                                                        ' 3F1, then 3F11.
+                                                        ' While the name is taken, the number after the handle
+                                                        ' grows: handle 3F becomes 3F1, then 3F2.
                                                         While Verifier_presence_groupe(db, Nom_du_group) = True
-                                                            Nom_du_group = Nom_du_group & i + 1
+                                                            i += 1
+                                                            Nom_du_group = Ent.Handle.ToString & i
                                                         End While
 
                                                         '
@@ -2061,10 +2066,9 @@ Public Class Class_Insertion_cables
                                                         'AJOUT DU GROUP + QUELQUES ENTITES
                                                         Dim grp As New Group
 
-                                                        ' The group is stored under the fixed key "OdaGroup"
-                                                        ' and then given its name. Lookups elsewhere go by
-                                                        ' Group.Name, not by this key.
-                                                        dict.SetAt("OdaGroup", grp)
+                                                        ' The group is stored under its own name, the key that
+                                                        ' Group.Name gives back.
+                                                        dict.SetAt(Nom_du_group, grp)
 
 
                                                         grp.Name = Nom_du_group
@@ -2074,10 +2078,6 @@ Public Class Class_Insertion_cables
                                                         grp.Append(Bloc.ObjectId)
 
                                                         grp.Dispose()
-                                                        ' Committed before the label is inserted, because
-                                                        ' the insertion looks the new name up in the groups
-                                                        ' dictionary in transactions of its own.
-                                                        Trans.Commit()
 
 
                                                         ' The new group name is passed, so the label goes
@@ -2104,7 +2104,7 @@ Public Class Class_Insertion_cables
             Finally
                 If BT_TR IsNot Nothing Then BT_TR.Dispose() 'Permet de disposer la variable du bloc BlockTable quel que soit la façon dont cette dernière a été quittée.
             End Try
-
+            Trans.Commit()
         End Using
 
     End Sub
@@ -3018,7 +3018,7 @@ Public Class Class_Insertion_cables
                                                 Dim row As Integer = DataGridView_Balise.Rows.Add
                                                 DataGridView_Balise.Item("Column_Balise_Position_X", row).Value = Bloc.Position.X
                                                 DataGridView_Balise.Item("Column_Balise_Position_Y", row).Value = Bloc.Position.Y
-                                                DataGridView_Balise.Item("Column_Balise_HANDLE", row).Value = Bloc.Handle.ToString
+                                                DataGridView_Balise.Item("Column_Balise_Handle", row).Value = Bloc.Handle.ToString
                                                 For i = 0 To Bloc.AttributeCollection.Count - 1
                                                     Using att_ref As AttributeReference = Bloc.AttributeCollection.Item(i).GetObject(OpenMode.ForRead)
                                                         If att_ref.Tag = "DISTANCE" Then
@@ -3027,10 +3027,10 @@ Public Class Class_Insertion_cables
                                                             ' becomes "2,5" before conversion.
                                                             Str_dist = Replace(Str_dist, ".", ",")
                                                             Str_dist = Replace(Str_dist, " ", "")
-                                                            Str_dist = Replace(Str_dist, "m", "")
-                                                            Str_dist = Replace(Str_dist, "M", "")
                                                             Str_dist = Replace(Str_dist, "cm", "")
                                                             Str_dist = Replace(Str_dist, "CM", "")
+                                                            Str_dist = Replace(Str_dist, "m", "")
+                                                            Str_dist = Replace(Str_dist, "M", "")
                                                             Dim Double_distance As Double = 0
 
                                                             Try
@@ -3049,7 +3049,7 @@ Public Class Class_Insertion_cables
                                                             End If
                                                         Else
                                                             If att_ref.Tag = "TENANT" Then
-                                                                DataGridView_Balise.Item("Column_Balise_TENANT", row).Value = att_ref.TextString
+                                                                DataGridView_Balise.Item("Column_Balise_Tenant", row).Value = att_ref.TextString
                                                                 If DataGridView_Balise.Item("Column_Balise_Tenant", row).Value Is Nothing Then
                                                                     DataGridView_Balise.Item("Column_Balise_Tenant", row).Value = ""
                                                                 End If
@@ -3400,8 +3400,6 @@ Public Class Class_Insertion_cables
                                                                                     prop2.Value = prop2.Value - Double_old
                                                                                 End If
                                                                             Next
-                                                                            'REFRESH BLOC
-                                                                            Trans.Commit()
                                                                             Exit For
 
                                                                         End If
@@ -3432,7 +3430,7 @@ Public Class Class_Insertion_cables
             Finally
                 If BT_TR IsNot Nothing Then BT_TR.Dispose() 'Permet de disposer la variable du bloc BlockTable quel que soit la façon dont cette dernière a été quittée.
             End Try
-
+            Trans.Commit()
         End Using
 
     End Sub

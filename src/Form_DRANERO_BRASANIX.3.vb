@@ -118,6 +118,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                     ' inserted without a selection.
                     If Not TreeView_Liste.SelectedNode Is Nothing Then
                         Class_d_insertion_cables.Inserer_les_sous_etiquettes(db, DataGridView_Axe, TreeView_Liste.SelectedNode.Name, my_form_inserer_bloc, True)
+                        Bool_modification_du_dwg = True
                     Else
                         MsgBox("Merci de sélectionner un circuit ")
                     End If
@@ -177,8 +178,11 @@ Partial Public Class Form_DRANERO_BrasaNix
     Private Sub Button_Open_DWG_Click(sender As Object, e As EventArgs) Handles Button_Open_DWG.Click
 
         Dim My_class_Path As Class_Logiciel_DRANERO_Brasanix = New Class_Logiciel_DRANERO_Brasanix
-        ' Starting a folder path opens it with the shell's default handler.
-        Process.Start(My_class_Path.Path_MES_MODELS)
+        ' No program of the system opens the drawing under Mono: it opens here, as through the Open
+        ' menu.
+        If Proposer_Enregistrement() = MsgBoxResult.Cancel Then Exit Sub
+        OpenFileDialog_DWG.FileName = My_class_Path.Path_MES_MODELS
+        Ouvrir_dessin(True)
 
     End Sub
 
@@ -224,6 +228,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                         End Using
 
                     Next
+                    Bool_modification_du_dwg = True
                     MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO-BrasaNix")
 
             End Select
@@ -265,6 +270,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                     Next
 
+                    Bool_modification_du_dwg = True
                     ' The tree is rebuilt from db once, after all deletions.
                     Unique_Class_Insertion_cables.Actualiser_liste_etiquette_cables_dans_treeview(db, TreeView_Liste, DataGridView_Carnet_Cables)
 
@@ -453,6 +459,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                             Unique_Class_Insertion_cables.Propoger_etiquette_au_sous_repere(db, DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex, DataGridView_Carnet_Cables)
                         End Using
                     Next
+                    Bool_modification_du_dwg = True
                     MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO-BrasaNix")
 
             End Select
@@ -519,11 +526,10 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                         Dim groupe_selectionner As String = Class_Insertion_cable.Nom_du_groupe_de_letiquette(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", column_index).Value, String))
 
-                        ' Exit Sub leaves the whole handler, so later selected rows are skipped
-                        ' and no completion message is shown.
+                        ' A group that already has its cable is skipped; the other selected rows go on.
                         If Class_Insertion_cable.Bool_verifier_si_cable_dans_groupe(db, groupe_selectionner) = True Then
                             MsgBox("CABLE déja présent dans ce groupe")
-                            Exit Sub
+                            Continue For
                         End If
 
                         Dim Couleur_cable As String
@@ -542,6 +548,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                             ' Each segment takes the layer of its origin block.
                             Class_Insertion_cable.Insertion_Cable_etiquette(db, Class_Insertion_cable.Position_bloc_suviant_handle(db, Handel_bloc_origine), Class_Insertion_cable.Position_bloc_suviant_handle(db, Handel_bloc_destination), groupe_selectionner, Class_Insertion_cable.layer_bloc_suviant_handle(db, Handel_bloc_origine), Couleur_cable)
+                            Bool_modification_du_dwg = True
 
                         Next
 

@@ -7,9 +7,11 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' first child node, and clears all other rows. The tab is switched even when no row matches or
     ''' the node is not a group.
     ''' </summary>
-    Private Sub ModifierEtiquetteCircuitToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ModifierEtiquetteCircuitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformationGroupeToolStripMenuItem.Click
         If TreeView_Liste.SelectedNode IsNot Nothing Then
             Dim Name_treeview As String = TreeView_Liste.SelectedNode.Name
+            ' The tab is shown first: a grid shown for the first time resets its current cell.
+            TabControl_Applications.SelectedTab = TabPage_Carnet_Cables
             If TreeView_Liste.SelectedNode.Text.Contains("Groupe") Then
 
                 If TreeView_Liste.SelectedNode.Nodes.Count > 0 Then
@@ -24,7 +26,6 @@ Partial Public Class Form_DRANERO_BrasaNix
                     Next
                 End If
             End If
-            TabControl_Applications.SelectedTab = TabPage_Carnet_Cables
         Else : MsgBox("Merci de sélectionner un circuit ")
         End If
     End Sub
@@ -32,6 +33,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     '=======================================================================
     '=======================================================================
     Private Sub ToolStripMenuItem_Créer_groupe_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_Créer_groupe.Click
+        If Bool_Open_dwg = False Then Exit Sub
         Dim My_Form_Select_Layer As New Form_Select_Layer
         My_Form_Select_Layer.Load_DB_bloc(db)
 
@@ -55,6 +57,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                 Using Class_Insertion_cables As New Class_Insertion_cables
                     Class_Insertion_cables.Actualiser_liste_etiquette_cables_dans_treeview(db, TreeView_Liste, DataGridView_Carnet_Cables)
                 End Using
+                Bool_modification_du_dwg = True
                 MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO-BRASANIX")
             End If
         End If
@@ -211,7 +214,10 @@ Partial Public Class Form_DRANERO_BrasaNix
     '    =======================================================================
     '    =======================================================================
     '    =======================================================================
-    Private Sub aligner_etiquette_sur_axe()
+    ''' <summary>
+    ''' With Bool_selection, only the labels of the selected rows of the cable schedule are aligned.
+    ''' </summary>
+    Private Sub aligner_etiquette_sur_axe(Optional Bool_selection As Boolean = False)
         MsgBox("BETA TEST : En cours de Test et dévellopement, disponible en 2019", MsgBoxStyle.Information, "DRANERO-BrasaNix")
         If Bool_Open_dwg = True Then
 
@@ -228,7 +234,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                 For i As Integer = 0 To DataGridView_Axe.Rows.Count - 1
 
                     Using Class_Insertion_cables As New Class_Insertion_cables
-                        Class_Insertion_cables.Rechercher_etiquette_a_aligner_et_ajouter_a_datagridview(db, DataGridView_Axe.Item("Column_Axe_Point", i).Value, DataGridView_Aligner_Etiquette, My_Form_Select_Layer.CheckedListBox1, False, DataGridView_Carnet_Cables)
+                        Class_Insertion_cables.Rechercher_etiquette_a_aligner_et_ajouter_a_datagridview(db, DataGridView_Axe.Item("Column_Axe_Point", i).Value, DataGridView_Aligner_Etiquette, My_Form_Select_Layer.CheckedListBox1, Bool_selection, DataGridView_Carnet_Cables)
                     End Using
                     If Nouveau_point_alignement_etiquette() = True Then
 
@@ -238,6 +244,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                     End If
                 Next
+                Bool_modification_du_dwg = True
             End If
             MsgBox("Traitement effectué", MsgBoxStyle.Information, "DRANERO-BrasaNix")
         End If
@@ -399,6 +406,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                         Class_Insertion_cables.Effacer_etiquette_au_sous_repere(db, i, DataGridView_Carnet_Cables, My_form_inserer_bloc)
                     End Using
                 Next
+                Bool_modification_du_dwg = True
 
                 MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO-BrasaNix")
             End If
@@ -424,7 +432,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             DataGridView_Carnet_Cables.Item("Column_Reperer", Int_row).Value = .TextBox_Repere.Text
             DataGridView_Carnet_Cables.Item("Column_Section", Int_row).Value = .TextBox_Section_cable.Text
             DataGridView_Carnet_Cables.Item("Column_Type", Int_row).Value = .TextBox_Type_cable.Text
-            DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", Int_row).Value = .TextBox_Disjoncteur.Text
+            DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", Int_row).Value = .TextBox_Disjoncteur.Text
             DataGridView_Carnet_Cables.Item("Column_Armoire", Int_row).Value = .TextBox_Armoire.Text
             DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value = .TextBox_Description.Text
             DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value = .TextBox_Commentaire.Text
@@ -456,12 +464,9 @@ Partial Public Class Form_DRANERO_BrasaNix
                 If Reponse_form_etiquette_circuits = vbYes Then
                     Sauvegarde_modification_groupe(My_Form_Info_Groupes, Integer_row_select)
 
-                    ' Clearing every row selection leaves exactly one selected cell after the next
-                    ' line, which is what the recursive call requires.
-                    For i As Integer = 0 To DataGridView_Carnet_Cables.Rows.Count - 1
-                        DataGridView_Carnet_Cables.Rows(i).Selected = False
-
-                    Next
+                    ' Clearing the selection leaves exactly one selected cell after the next line,
+                    ' which is what the recursive call requires.
+                    DataGridView_Carnet_Cables.ClearSelection()
 
                     ' Row 0 has no previous row, so a Yes there saves and stops.
                     If Not Integer_row_select = 0 Then
@@ -472,9 +477,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                 ElseIf Reponse_form_etiquette_circuits = vbNo Then
                     Sauvegarde_modification_groupe(My_Form_Info_Groupes, Integer_row_select)
-                    For i As Integer = 0 To DataGridView_Carnet_Cables.Rows.Count - 1
-                        DataGridView_Carnet_Cables.Rows(i).Selected = False
-                    Next
+                    DataGridView_Carnet_Cables.ClearSelection()
                     ' The last row has no next row, so a No there saves and stops.
                     If Not Integer_row_select = DataGridView_Carnet_Cables.Rows.Count - 1 Then
                         DataGridView_Carnet_Cables.Item(0, Integer_row_select + 1).Selected = True
@@ -582,6 +585,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                         Class_Insertion_cables.Inserer_les_sous_etiquettes(db, DataGridView_Axe, TreeView_Liste.SelectedNode.Name, My_form_inserer_bloc, False)
                     Next
                 End Using
+                Bool_modification_du_dwg = True
                 MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO BRASANIX")
             End If
             TreeView_Liste.Visible = True

@@ -19,7 +19,7 @@ Public Class Form_Informations_groupe
             TextBox_Repere.Text = .Item("Column_Reperer", Int_row).Value
             TextBox_Section_cable.Text = .Item("Column_Section", Int_row).Value
             TextBox_Type_cable.Text = .Item("Column_Type", Int_row).Value
-            TextBox_Disjoncteur.Text = .Item("Column_REPERE_DISJONCTEUR", Int_row).Value
+            TextBox_Disjoncteur.Text = .Item("Column_Repere_disjoncteur", Int_row).Value
             TextBox_Armoire.Text = .Item("Column_Armoire", Int_row).Value
             TextBox_Description.Text = .Item("Column_Description", Int_row).Value
             TextBox_Commentaire.Text = .Item("Column_Commentaire", Int_row).Value
