@@ -187,6 +187,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' Actualise le carnet de câbles depuis le dessin.
     ''' </summary>
     Public Sub Actualiser_Datagridview_cables()
+        DataGridView_Carnet_Cables.Rows.Clear()
         Using Class_carnet As New Class_Outils_Carnet_Cables
             Class_carnet.Creation_Carnet_cable(db, DataGridView_Carnet_Cables, False, Nothing)
         End Using
