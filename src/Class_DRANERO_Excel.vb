@@ -766,7 +766,7 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
          If Flag_COMMENTAIRE Then
             For q = 0 To Nombre_etiquette - 1
                ' Same # handling as the description.
-               flag_change = Word_replace(oDoc, "#COMMENTAIRE#", Replace(Datagridview_cable.Item("Column_COMMENTAIRE", i).Value, "#", " "))
+               flag_change = Word_replace(oDoc, "#COMMENTAIRE#", Replace(Datagridview_cable.Item("Column_Commentaire", i).Value, "#", " "))
             Next
          End If
          If Flag_DISJONCTEUR Then

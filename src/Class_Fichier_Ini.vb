@@ -219,7 +219,7 @@ Public Class Class_Fichier_Ini
                 ' Row indexes are zero-based, so an index equal to RowCount is already past the
                 ' last row.
                 If MyDatagridview.RowCount - 1 < mynumrow Then
-                    For t = 0 To MyDatagridview.RowCount - mynumrow
+                    For t = 0 To mynumrow - MyDatagridview.RowCount
                         MyDatagridview.Rows.Add()
                     Next
                 End If

@@ -847,7 +847,6 @@ Public Class Class_Insertion_cables
             End Using
             T.Commit()
         End Using
-        db = Nothing
         Lettre_layer = Str
     End Function
 

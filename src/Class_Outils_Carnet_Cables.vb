@@ -1581,8 +1581,8 @@ Exit_loop:
                                 DataGridView_Carnet_Cables.Item("Column_Armoire", index).Style.BackColor = Color.White
                                 DataGridView_Carnet_Cables.Item("Column_Armoire", index).Value = Str_Repere_verification
                             ElseIf Str_Liste_dranero = "Repère Disjoncteur" Then
-                                DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", index).Style.BackColor = Color.White
-                                DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", index).Value = Str_Repere_verification
+                                DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", index).Style.BackColor = Color.White
+                                DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", index).Value = Str_Repere_verification
                             ElseIf Str_Liste_dranero = "Description" Then
                                 DataGridView_Carnet_Cables.Item("Column_Description", index).Style.BackColor = Color.White
                                 ' The first description line is put in front of what the cell
@@ -1965,7 +1965,7 @@ Exit_loop:
 
     ''' <summary>
     ''' Writes the grid row back into one block reference. The mapping rows are matched the same way
-    ''' as during import, but the list label is compared as stored.
+    ''' as during import.
     ''' </summary>
     Private Sub Save_Attribut_depuis_datagridview(ByRef ta As Transaction, db As Database, ByRef id As ObjectId, ByRef DataGridView_Carnet_Cables As DataGridView, ByRef DataGridView_Liste_variable As DataGridView, Int_row As Integer)
 
@@ -1994,6 +1994,7 @@ Exit_loop:
                         Dim Str_Atributes_dranero As String = DataGridView_Liste_variable.Item("Column_Attribut", j).Value
 
                         Dim Str_Liste_dranero As String = DataGridView_Liste_variable.Item("Column_Liste", j).Value
+                        Str_Liste_dranero = Traduction_equivalence_dranero(Str_Liste_dranero)
 
                         Dim int_similariter = InStr(Str_name_block, Str_Name_bloc_dranero)
                         If AttRef.Tag = Str_Atributes_dranero And int_similariter > 0 Then
@@ -2004,7 +2005,7 @@ Exit_loop:
                             ElseIf Str_Liste_dranero = "Type de câble" Then
                                 CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Type", Int_row).Value
                             ElseIf Str_Liste_dranero = "Repère Disjoncteur" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_REPERE_DISJONCTEUR", Int_row).Value
+                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", Int_row).Value
                             ElseIf Str_Liste_dranero = "Tenant" Then
                                 CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Armoire", Int_row).Value
                             ElseIf Str_Liste_dranero = "Description" Then
@@ -2073,9 +2074,8 @@ Exit_loop:
 
         Using AcTrans As Transaction = db.TransactionManager.StartTransaction()
             Using AcBlkTblMdlSpc As BlockTable = db.BlockTableId.GetObject(OpenMode.ForRead)
-                ' Only the current space is scanned, while import reads model space. Blocks
-                ' outside the current space are not updated.
-                Using BlkTblRec As BlockTableRecord = db.CurrentSpaceId.GetObject(OpenMode.ForWrite, False, True)
+                ' Model space is scanned, as during import.
+                Using BlkTblRec As BlockTableRecord = AcTrans.GetObject(AcBlkTblMdlSpc(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
                     Try
                         For Each ObjId As ObjectId In BlkTblRec
                             Form_DRANERO_BrasaNix.Progress_Bar_UP()

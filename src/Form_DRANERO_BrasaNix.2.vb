@@ -544,7 +544,7 @@ Partial Public Class Form_DRANERO_BrasaNix
             Me.DataGridView_Carnet_Cables.Item("Column_Description", rowIndex).Value = list_value(3)
             Me.DataGridView_Carnet_Cables.Item("Column_Puissance", rowIndex).Value = list_value(4)
             Me.DataGridView_Carnet_Cables.Item("Column_Longueur", rowIndex).Value = list_value(5)
-            Me.DataGridView_Carnet_Cables.Item("Column_COMMENTAIRE", rowIndex).Value = list_value(6)
+            Me.DataGridView_Carnet_Cables.Item("Column_Commentaire", rowIndex).Value = list_value(6)
             Me.DataGridView_Carnet_Cables.Item("Column_Armoire", rowIndex).Value = list_value(7)
             ' Dropped rows are checked again against the import from the layout plan.
             My_Form_Import_depuis_plan.Verification_départ_importe(Me.DataGridView_Carnet_Cables)

@@ -549,7 +549,7 @@ Partial Class Form_DRANERO_BrasaNix
         '
         Me.Column_COMMENTAIRE.AutoSizeMode = System.Windows.Forms.DataGridViewAutoSizeColumnMode.None
         resources.ApplyResources(Me.Column_COMMENTAIRE, "Column_COMMENTAIRE")
-        Me.Column_COMMENTAIRE.Name = "Column_COMMENTAIRE"
+        Me.Column_COMMENTAIRE.Name = "Column_Commentaire"
         '
         'Column_Repere_disjoncteur
         '

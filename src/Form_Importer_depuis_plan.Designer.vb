@@ -48,6 +48,7 @@ Partial Class Form_Importer_depuis_plan
         Me.Column_Y = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column_Calque = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column_Couleur = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.Column_Repere_disjoncteur = New System.Windows.Forms.DataGridViewTextBoxColumn()
         CType(Me.DataGridView_Carnet_Cables, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SplitContainer1.Panel1.SuspendLayout()
@@ -125,7 +126,7 @@ Partial Class Form_Importer_depuis_plan
         Me.DataGridView_Carnet_Cables.AllowUserToResizeRows = False
         Me.DataGridView_Carnet_Cables.BackgroundColor = System.Drawing.SystemColors.ControlLightLight
         Me.DataGridView_Carnet_Cables.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView_Carnet_Cables.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column_Handel, Me.Column_Reperer, Me.Column_Section, Me.Column_Type, Me.Column_Armoire, Me.Column_Description, Me.Column_Puissance, Me.Column_Longueur, Me.Column_Commentaire, Me.Column_Vérification, Me.Column_X, Me.Column_Y, Me.Column_Calque, Me.Column_Couleur})
+        Me.DataGridView_Carnet_Cables.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Column_Handel, Me.Column_Reperer, Me.Column_Section, Me.Column_Type, Me.Column_Armoire, Me.Column_Description, Me.Column_Puissance, Me.Column_Longueur, Me.Column_Commentaire, Me.Column_Vérification, Me.Column_X, Me.Column_Y, Me.Column_Calque, Me.Column_Couleur, Me.Column_Repere_disjoncteur})
         DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.LightGray
         DataGridViewCellStyle1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -307,6 +308,12 @@ Partial Class Form_Importer_depuis_plan
         Me.Column_Couleur.Name = "Column_Couleur"
         Me.Column_Couleur.Visible = False
         '
+        'Column_Repere_disjoncteur
+        '
+        Me.Column_Repere_disjoncteur.HeaderText = "Repère disjoncteur"
+        Me.Column_Repere_disjoncteur.Name = "Column_Repere_disjoncteur"
+        Me.Column_Repere_disjoncteur.ReadOnly = True
+        '
         'Form_Importer_depuis_plan
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -355,4 +362,5 @@ Partial Class Form_Importer_depuis_plan
     Friend WithEvents Column_Y As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column_Calque As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column_Couleur As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column_Repere_disjoncteur As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class
