@@ -12,6 +12,7 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub Les_parametres_enregistres_sont_relus()
+        Fenetre()
         Dim Str_ini = New CarnetDWG.Class_Logiciel_DRANERO_Brasanix().Path_myplsbrasanix_ini
         Dim Str_sauvegarde = IO.File.ReadAllText(Str_ini)
         Try
@@ -37,6 +38,7 @@ Public Class DemarrageTests
 
     <Fact>
     Public Sub Un_fichier_ini_illisible_est_remplace_par_celui_du_logiciel()
+        Fenetre()
         Dim Str_ini = New CarnetDWG.Class_Logiciel_DRANERO_Brasanix().Path_myplsbrasanix_ini
         Dim Str_sauvegarde = IO.File.ReadAllText(Str_ini)
         Try
