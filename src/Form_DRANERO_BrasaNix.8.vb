@@ -6,7 +6,6 @@ Partial Public Class Form_DRANERO_BrasaNix
     Private Sub ToolStripButton_actu_tableau_Click(sender As Object, e As EventArgs) Handles ToolStripButton_actu_tableau.Click
         If Bool_Open_dwg Then
             Active_Progress_bar()
-            DataGridView_Carnet_Cables.Rows.Clear()
             Actualiser_Datagridview_cables()
             Arret_Progress_bar()
         End If
