@@ -1098,7 +1098,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                         If attRef.TextString <> "" Then
                             Try
 
-                                Dim Db_att_value As Double = Convert.ToDouble(Replace(attRef.TextString, ",", "."), Globalization.CultureInfo.InvariantCulture)
+                                Dim Db_att_value As Double = Convert.ToDouble(Replace(attRef.TextString, ".", ","))
                                 Db_att_value = Math.Round(Db_att_value, 2)
                                 DataGridView_Nomenclature.Item("Column_Quantité_Attribut", int_row_en_cours).Value += Db_att_value
                             Catch

@@ -21,7 +21,7 @@ Public Class AppelsTests
                                   End Sub)
         Assert.Equal({"Elec SA", "1 rue Haute", "Lyon", "M. Martin"}, Cellules(Str_classeur, 1, "G2", "H2", "I2", "J2"))
         Assert.StartsWith("Exemple.dwg - ", Cellules(Str_classeur, 1, "K2")(0))
-        Assert.Equal({"TD12", "TGBT", "Normal", "3G2,5", "Prises  Bureau", "TD", "2.2", " kW"}, Cellules(Str_classeur, 2, "A2", "B2", "C2", "G2", "H2", "I2", "J2", "K2"))
+        Assert.Equal({"TD12", "TGBT", "Normal", "3G2,5", "Prises  Bureau", "TD", "2,2", " kW"}, Cellules(Str_classeur, 2, "A2", "B2", "C2", "G2", "H2", "I2", "J2", "K2"))
     End Sub
 
     <Fact>

@@ -7,7 +7,8 @@ Imports Teigha.DatabaseServices
 ''' groupes C1 (étiquette C1 tenant TD1, prises en (0,0), (3,4), (3,10), texte « Bureau 12 »),
 ''' C2 (étiquette C2 tenant TD2, deux luminaires) et VIDE (un luminaire, sans étiquette), deux
 ''' spots hors groupe, axes Y = 80 et 40, balises (0,-10) TD1 15, (100,0) TD2 40cm, (2,2) sans
-''' tenant 5, échelle 1 et hauteur « 4 m ».
+''' tenant 5.5, échelle 1 et hauteur « 4.2 m » ; puissance des luminaires 50.5, hauteur des
+''' prises 1.5 : en culture française, 4.2 compte pour 4 (entier) et 50.5 pour 50,5.
 ''' </summary>
 Public Class InsertionTests
     Implements IDisposable
@@ -132,7 +133,7 @@ Public Class InsertionTests
                    Assert.Equal("ETIQUETTE CABLE", f.TreeView_Liste.Nodes("C1").Nodes(0).Text)
                    Assert.Empty(f.TreeView_Liste.Nodes("VIDE").Nodes)
                    Assert.Equal({40.0, 80.0}, Colonne(f.DataGridView_Axe, "Column_Axe_Point"))
-                   Assert.Equal({15.0, 40.0, 5.0}, Colonne(f.DataGridView_Balise, "Column_Balise_Distance"))
+                   Assert.Equal({15.0, 40.0, 5.5}, Colonne(f.DataGridView_Balise, "Column_Balise_Distance"))
                    Assert.Equal("1", f.TextBox_Echelle.Text)
                    Assert.Equal(4D, f.NumericUpDown_hauteur_bat.Value)
                    CType(Blocs(f, "DRANERO_ECHELLE")(0).AttributeCollection(0).GetObject(OpenMode.ForWrite), AttributeReference).TextString = "50cm"
@@ -308,7 +309,7 @@ Public Class InsertionTests
                    f.ImporterLesPuissancesToolStripMenuItem.PerformClick()
                    Reponse_MsgBox = DialogResult.OK
                    Assert.Equal("300W", Cellule(f, "C1", "Column_Puissance"))
-                   Assert.Equal("100W", Cellule(f, "C2", "Column_Puissance"))
+                   Assert.Equal("101W", Cellule(f, "C2", "Column_Puissance"))
                End Sub)
     End Sub
 
@@ -318,19 +319,19 @@ Public Class InsertionTests
         Sur_UI(Sub()
                    ' Groupe : demi-périmètre des prises 3 + 10, plus le plus court détour vers une balise
                    ' (du tenant TD1 : 10 jusqu'à (0,-10) ; sans tenant : 3 jusqu'à (2,2)) ; balise : sa
-                   ' distance ; descentes : (4 - 1) x 3 prises ; câble : (3,10) (3,4) (0,0) = 6 + 5.
+                   ' distance ; descentes : (4 - 1,5) x 3 prises ; câble : (3,10) (3,4) (0,0) = 6 + 5.
                    Using d As New Form_Informations_groupe
                        d.Load_Informations(f.db, f.DataGridView_Carnet_Cables, Ligne(f, "C1"))
                        d.Parametre_ouverture_form()
-                       Assert.Equal({"23", "15", "16", "5", "9", "11"}, {d.TextBox_AVEC_TENANT_Groupe.Text, d.TextBox_AVEC_TENANT_Balise.Text, d.TextBox_SANS_TENANT_Groupe.Text, d.TextBox_SANS_TENANT_Balise.Text, d.TextBox_Hauteur.Text, d.TextBox_Longueur_cables.Text})
+                       Assert.Equal({"23", "15", "16", "5,5", "7,5", "11"}, {d.TextBox_AVEC_TENANT_Groupe.Text, d.TextBox_AVEC_TENANT_Balise.Text, d.TextBox_SANS_TENANT_Groupe.Text, d.TextBox_SANS_TENANT_Balise.Text, d.TextBox_Hauteur.Text, d.TextBox_Longueur_cables.Text})
                    End Using
                    Selectionner(f, "C1")
                    Reponse_MsgBox = DialogResult.Yes
                    f.ImporterLesLongueursToolStripMenuItem.PerformClick()
-                   Assert.Equal("47m", Cellule(f, "C1", "Column_Longueur"))
+                   Assert.Equal("45,5m", Cellule(f, "C1", "Column_Longueur"))
                    f.ImporterLesLongueursTotalesSANSVérificationsDuTenantToolStripMenuItem.PerformClick()
                    Reponse_MsgBox = DialogResult.OK
-                   Assert.Equal("30m", Cellule(f, "C1", "Column_Longueur"))
+                   Assert.Equal("29m", Cellule(f, "C1", "Column_Longueur"))
                End Sub)
     End Sub
 
