@@ -505,7 +505,7 @@ Public Class Class_Insertion_cables
                     'récupérer la position de la boite de derivation
                     Insertion_Bloc_DYNAMIQUE_Model_Space(db, My_fomr_inserer_bloc, Position_bloc_suviant_handle(db, str_handle_bloc), Str_Nom_groupe, DataGridView_Axe)
                 Else
-                    MsgBox("Impossible d'insérer l'etiquette. Nous n'avons trouvé aucune boite de dérivation ou bloc dans le groupe " & TreeView_Liste.SelectedNode.Text)
+                    MsgBox("Impossible d'insérer l'etiquette. Nous n'avons trouvé aucune boite de dérivation ou bloc dans le groupe " & Str_Nom_groupe)
                 End If
             End If
         Else

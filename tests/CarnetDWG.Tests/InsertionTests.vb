@@ -5,7 +5,8 @@ Imports Teigha.DatabaseServices
 ''' <summary>
 ''' Onglets Insertion et Bâtiment, et menus de groupes du carnet, sur tests/data/Batiment.dwg :
 ''' groupes C1 (étiquette C1 tenant TD1, prises en (0,0), (3,4), (3,10), texte « Bureau 12 »),
-''' C2 (étiquette C2 tenant TD2, deux luminaires) et VIDE (un luminaire, sans étiquette), deux
+''' C2 (étiquette C2 tenant TD2, deux luminaires), TEXTE (un texte seul) et VIDE (un luminaire, sans
+''' étiquette), deux
 ''' spots hors groupe, axes Y = 80 et 40, balises (0,-10) TD1 15, (100,0) TD2 40cm, (2,2) sans
 ''' tenant 5.5, échelle 1 et hauteur « 4.2 m » ; puissance des luminaires 50.5, hauteur des
 ''' prises 1.5 : en culture française, 4.2 compte pour 4 (entier) et 50.5 pour 50,5.
@@ -128,7 +129,7 @@ Public Class InsertionTests
     Public Sub Actualiser_remplit_l_arbre_les_axes_les_balises_et_l_echelle()
         Dim f = Batiment()
         Sur_UI(Sub()
-                   Assert.Equal({"C1", "C2", "VIDE"}, f.TreeView_Liste.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
+                   Assert.Equal({"C1", "C2", "TEXTE", "VIDE"}, f.TreeView_Liste.Nodes.Cast(Of TreeNode).Select(Function(n) n.Name))
                    Assert.Contains("Repère cable : C1 - Description : Bureau", f.TreeView_Liste.Nodes("C1").Text)
                    Assert.Equal("ETIQUETTE CABLE", f.TreeView_Liste.Nodes("C1").Nodes(0).Text)
                    Assert.Empty(f.TreeView_Liste.Nodes("VIDE").Nodes)
@@ -156,7 +157,7 @@ Public Class InsertionTests
                    For Each Spot In Spots
                        Assert.Equal({"SPOT", "DRANERO_Repere_cable_T"}, Noms(f, Spot.Handle.ToString))
                    Next
-                   Assert.Equal(Spots.Count + 3, Groupes(f).Count)
+                   Assert.Equal(Spots.Count + 4, Groupes(f).Count)
                    Assert.True(Champ(f, "Bool_modification_du_dwg"))
                End Sub)
     End Sub
@@ -166,8 +167,12 @@ Public Class InsertionTests
         Dim f = Batiment()
         Repondre(Of Form_Inserer_Bloc)(Sub(d) d.Button1.PerformClick())
         Sur_UI(Sub()
+                   Messages.Clear()
                    f.ToolStripMenuItem_insertion_etiquette_circuit.PerformClick()
-                   Assert.All(Groupes(f).Keys, Sub(g) Assert.Single(Noms(f, g), "DRANERO_Repere_cable_T"))
+                   ' TEXTE, sans bloc, passe avant VIDE : un message le nomme et la boucle continue
+                   Assert.Contains(Messages, Function(m) m.Contains("aucune boite de dérivation ou bloc dans le groupe TEXTE"))
+                   Assert.Contains(Messages, Function(m) m.Contains("Traitement terminé"))
+                   Assert.All(Groupes(f).Keys.Where(Function(g) g <> "TEXTE"), Sub(g) Assert.Single(Noms(f, g), "DRANERO_Repere_cable_T"))
                    Assert.Equal("ELEC", Groupes(f)("VIDE").OfType(Of BlockReference).Last.Layer)
                    Messages.Clear()
                    f.TreeView_Liste.SelectedNode = f.TreeView_Liste.Nodes("VIDE")
