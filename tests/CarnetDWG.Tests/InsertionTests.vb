@@ -344,6 +344,10 @@ Public Class InsertionTests
     Public Sub Inserer_les_cables_entre_les_blocs_du_groupe_une_fois()
         Dim f = Batiment()
         Sur_UI(Sub()
+                   ' Le plan n'a pas de câble : il prend celui du dessin modèle livré, comme un utilisateur
+                   Using Class_Insertion As New Class_Insertion_cables
+                       Class_Insertion.Importations_Bloc(f.db, "DRANERO_CABLE")
+                   End Using
                    Selectionner(f, "C1")
                    For i = 1 To 2
                        Messages.Clear()
