@@ -11,13 +11,32 @@ Public Class Form_Parametre_Carnet_cables
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        Lire_parametres()
+    End Sub
+
+    ''' <summary>
+    ''' Zones de texte, largeur et tableau reprennent ce qui est enregistré dans le fichier INI.
+    ''' </summary>
+    Private Sub Lire_parametres()
         Dim class_ini As New Class_Fichier_Ini
         For Each MyTextBox As TextBox In TabPage_Etiquettes.Controls.OfType(Of TextBox)()
             MyTextBox.Text = class_ini.Function_Read_Valeur_Fichier_INI_XML(Str_Section, MyTextBox.Name)
         Next
         Dim Str_largeur As String = class_ini.Function_Read_Valeur_Fichier_INI_XML(Str_Section, NumericUpDown_Largeur_etiquette.Name)
         If Str_largeur <> "" Then NumericUpDown_Largeur_etiquette.Value = Val(Str_largeur)
+        DataGridView_Liste_variable.Rows.Clear()
         class_ini.Function_Open_DATAGRDIVEIW_Fichier_INI_XML("CARNET-CABLES-MYBLOC", DataGridView_Liste_variable)
+    End Sub
+
+    ''' <summary>
+    ''' Annuler ou la croix : la fenêtre, que les classes lisent encore, reprend ce qui est
+    ''' enregistré, sans sa ligne d'ajout.
+    ''' </summary>
+    Private Sub Form_Parametre_Carnet_cables_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Me.DialogResult <> DialogResult.OK Then
+            DataGridView_Liste_variable.AllowUserToAddRows = False
+            Lire_parametres()
+        End If
     End Sub
 
     ''' <summary>

@@ -37,6 +37,24 @@ Public Class DemarrageTests
     End Sub
 
     <Fact>
+    Public Sub Annuler_les_parametres_rend_ceux_qui_sont_enregistres()
+        Dim f = Fenetre()
+        Sur_UI(Sub()
+                   Dim Parametres = f.My_Form_Parametre
+                   ' Le message posté passe dans la boucle de la fenêtre modale ouverte par le menu
+                   f.BeginInvoke(Sub()
+                                     Parametres.TextBox_Nom_bloc_etiquette.Text = "AUTRE_BLOC"
+                                     Parametres.NumericUpDown_Largeur_etiquette.Value = 3
+                                     Parametres.Cancel_Button.PerformClick()
+                                 End Sub)
+                   f.CarnetDeCâblesToolStripMenuItem1.PerformClick()
+                   Assert.Equal("DRANERO_Repere_cable_T", Parametres.TextBox_Nom_bloc_etiquette.Text)
+                   Assert.Equal(10D, Parametres.NumericUpDown_Largeur_etiquette.Value)
+                   Assert.False(Parametres.DataGridView_Liste_variable.AllowUserToAddRows)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Un_fichier_ini_illisible_est_remplace_par_celui_du_logiciel()
         Fenetre()
         Dim Str_ini = New CarnetDWG.Class_Logiciel_DRANERO_Brasanix().Path_myplsbrasanix_ini
