@@ -175,7 +175,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
     End Sub
 
-    Private Sub Button_Open_DWG_Click(sender As Object, e As EventArgs) Handles Button_Open_DWG.Click
+    Private Sub Button_Open_DWG_Click(sender As Object, e As EventArgs) Handles Button_Open_DWG.Click, Button9.Click
 
         Dim My_class_Path As Class_Logiciel_DRANERO_Brasanix = New Class_Logiciel_DRANERO_Brasanix
         ' No program of the system opens the drawing under Mono: it opens here, as through the Open
@@ -639,13 +639,6 @@ Partial Public Class Form_DRANERO_BrasaNix
     End Sub
 
 #End Region
-
-    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
-
-        Dim My_class_Path As Class_Logiciel_DRANERO_Brasanix = New Class_Logiciel_DRANERO_Brasanix
-        Process.Start(My_class_Path.Path_MES_MODELS)
-
-    End Sub
 
     Private Sub Button1_Click_1(sender As Object, e As EventArgs) Handles Button1.Click
 

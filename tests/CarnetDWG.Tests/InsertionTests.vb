@@ -373,20 +373,16 @@ Public Class InsertionTests
 
     <Fact>
     Public Sub Ouvrir_mes_modeles_dans_le_logiciel()
-        Dim Str_modeles = New Class_Logiciel_DRANERO_Brasanix().Path_MES_MODELS
-        Dim Bool_copie = Not IO.File.Exists(Str_modeles)
-        If Bool_copie Then IO.File.Copy(Copie("Batiment.dwg"), Str_modeles)
-        Try
+        ' Le dessin modèle livré, copié au démarrage ; le bouton de l'onglet Insertion et celui de l'Aide
+        For Each Str_onglet In {"TabPage_Insertion", "TabPage_Aide_Licence"}
             Dim f = Batiment()
             Sur_UI(Sub()
-                       f.TabControl_Applications.SelectedTab = f.TabPage_Insertion
-                       f.Button_Open_DWG.PerformClick()
+                       f.TabControl_Applications.SelectedTab = f.TabControl_Applications.TabPages(Str_onglet)
+                       If Str_onglet = "TabPage_Insertion" Then f.Button_Open_DWG.PerformClick() Else f.Button9.PerformClick()
                        Assert.True(Champ(f, "Bool_Open_dwg"))
-                       Assert.Equal(Str_modeles, f.db.Filename)
+                       Assert.Equal(New Class_Logiciel_DRANERO_Brasanix().Path_MES_MODELS, f.db.Filename)
                    End Sub)
-        Finally
-            If Bool_copie Then IO.File.Delete(Str_modeles)
-        End Try
+        Next
     End Sub
 
 End Class
