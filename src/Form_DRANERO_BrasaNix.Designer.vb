@@ -451,7 +451,7 @@ Partial Class Form_DRANERO_BrasaNix
         DataGridViewCellStyle51.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle51.BackColor = System.Drawing.Color.LightGray
         DataGridViewCellStyle51.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle51.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle51.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle51.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle51.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle51.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
@@ -1912,7 +1912,7 @@ Partial Class Form_DRANERO_BrasaNix
         DataGridViewCellStyle57.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle57.BackColor = System.Drawing.Color.LightGray
         DataGridViewCellStyle57.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        DataGridViewCellStyle57.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        DataGridViewCellStyle57.ForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle57.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle57.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle57.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
@@ -1920,7 +1920,7 @@ Partial Class Form_DRANERO_BrasaNix
         resources.ApplyResources(Me.DataGridView_Verification, "DataGridView_Verification")
         Me.DataGridView_Verification.Name = "DataGridView_Verification"
         Me.DataGridView_Verification.RowHeadersVisible = False
-        Me.DataGridView_Verification.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.SystemColors.ActiveCaptionText
+        Me.DataGridView_Verification.RowTemplate.DefaultCellStyle.ForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridView_Verification.RowTemplate.DefaultCellStyle.SelectionForeColor = System.Drawing.SystemColors.ControlText
         Me.DataGridView_Verification.RowTemplate.Height = 20
         '

@@ -94,6 +94,8 @@ Public Class CarnetTests
                    Assert.Equal({"C1", "C2", "C1", ""}, Colonne(g, "Column_Reperer"))
                    Assert.Equal({"TD1", "TD1", "TD2", "TD2"}, Colonne(g, "Column_Armoire"))
                    Assert.Equal({"ELEC", "ELEC", "ECLAIRAGE", "ECLAIRAGE"}, Colonne(g, "Column_Calque"))
+                   ' Le texte se lit sur les cellules que le code peint en blanc
+                   Assert.NotEqual(System.Drawing.Color.White.ToArgb, g("Column_Reperer", 0).InheritedStyle.ForeColor.ToArgb)
                    Assert.Equal({"3G2.5", "U1000R2V", "Q1", "Prises bureau #  # ", "25m", "2000W", "Goulotte #  # ", "100", "200"},
                                 {"Column_Section", "Column_Type", "Column_Repere_disjoncteur", "Column_Description", "Column_Longueur", "Column_Puissance", "Column_Commentaire", "Column_X", "Column_Y"}.Select(Function(c) CStr(g(c, 0).Value)))
                End Sub)
@@ -389,6 +391,7 @@ Public Class CarnetTests
                    Dim Deja = Function() Enumerable.Range(0, g.RowCount).Select(Function(i) g("Column_Reperer", i).Style.BackColor = System.Drawing.Color.LightCoral).ToArray
                    ' Les câbles sans repère ne viennent pas ; ceux du carnet sont marqués
                    Assert.Equal({"C1", "C9", "C1"}, Colonne(g, "Column_Reperer"))
+                   Assert.NotEqual(System.Drawing.Color.White.ToArgb, g("Column_Reperer", 1).InheritedStyle.ForeColor.ToArgb)
                    Assert.Equal({"Q2", "Eclairage hall #  # "}, {g("Column_Repere_disjoncteur", 1).Value, g("Column_Description", 1).Value})
                    Assert.Equal({True, False, True}, Deja())
                    Import.ComboBox_Liste_tenant.Text = "TD2"

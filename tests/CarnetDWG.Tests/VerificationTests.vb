@@ -53,6 +53,7 @@ Public Class VerificationTests
                    Assert.True(Champ(f, "bool_schema_is_open"))
                    Assert.Equal({"C1", "C2", "C4"}, V.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Column_Reperer").Value)))
                    Assert.Equal("Vérification effectuée", Verif(V, "C1").Value)
+                   Assert.NotEqual(Color.White.ToArgb, V("Column_Reperer", 0).InheritedStyle.ForeColor.ToArgb)
                    Assert.Equal(Color.LightGreen, Verif(V, "C1").Style.BackColor)
                    Assert.Equal(" Erreur Séction de câble : 3G1.5", Verif(V, "C2").Value)
                    Assert.Equal(Color.LightCoral, Verif(V, "C2").Style.BackColor)
