@@ -750,7 +750,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
     ''' Returns the text of the first attribute whose tag is listed under
     ''' NOMENCLATURE-ATT-REFERENCE, or "" when there is none.
     ''' </summary>
-    Private Function Valeur_Attribut_Reference(ByRef id As ObjectId) As String
+    Friend Function Valeur_Attribut_Reference(ByRef id As ObjectId) As String
         Dim Str_Valeur_Visiblite_bloc As String = ""
         Using br As Teigha.DatabaseServices.BlockReference = id.GetObject(OpenMode.ForRead, False, True)
             Dim class_ini As New Class_Fichier_Ini

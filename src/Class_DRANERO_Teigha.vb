@@ -132,14 +132,14 @@ Public Class Class_DRANERO_Teigha
         If Bool_creer_image Then Image_cellule = New Bitmap(panel1.Width, panel1.Height)
     End Sub
 
-    'Handle de la première référence du bloc de la ligne (nom, visibilité " #valeur#") dans Column_HANDLE
+    'Handle de la première référence du bloc de la ligne (nom, visibilité " #valeur#", attribut de référence " $valeur$") dans Column_HANDLE
     Public Sub MAJ_COLONNE_HANDLE_ZOOM_IMAGE(ByRef db As Database, ByVal Str_nom_bloc As String, ByVal Str_visibilite As String, ByVal DataGridView_Nomenclature As DataGridView, ByVal int_ligne As Integer)
         Dim Str_nom As String = Str_nom_bloc
         If Not Str_visibilite = "" Then Str_nom = Replace(Str_nom, Str_visibilite, "")
         Dim Str_reference As String = DataGridView_Nomenclature.Item("Column_Block_Reference", int_ligne).Value
         If Not Str_reference = "" Then Str_nom = Replace(Str_nom, Str_reference, "")
 
-        Using ta As Transaction = db.TransactionManager.StartTransaction()
+        Using ta As Transaction = db.TransactionManager.StartTransaction(), Nomenclature As New Class_DRANERO_Nomenclature
             Using ms As BlockTableRecord = ta.GetObject(db.CurrentSpaceId, OpenMode.ForRead)
                 For Each objId As ObjectId In ms
                     Dim br As BlockReference = TryCast(ta.GetObject(objId, OpenMode.ForRead), BlockReference)
@@ -150,7 +150,9 @@ Public Class Class_DRANERO_Teigha
                                 If prop.PropertyTypeCode = 1 AndAlso " #" & prop.Value.ToString & "#" = Str_visibilite Then Bool_visibilite_ok = True
                             Next
                         End If
-                        If Bool_visibilite_ok Then
+                        'Même valeur de l'attribut de référence que la ligne (aucune pour une ligne sans " $valeur$")
+                        Dim Str_valeur As String = Nomenclature.Valeur_Attribut_Reference(objId)
+                        If Bool_visibilite_ok AndAlso If(Str_valeur = "", "", " $" & Str_valeur & "$") = Str_reference Then
                             DataGridView_Nomenclature.Item("Column_HANDLE", int_ligne).Value = br.Handle.ToString
                             Exit For
                         End If

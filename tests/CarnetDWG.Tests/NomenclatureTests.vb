@@ -308,12 +308,17 @@ Public Class NomenclatureTests
                    f.ToolStripMenuItem_MAJ_IMAGES.PerformClick()
                    Assert.True(Champ(f, "bool_image_crée"))
                    Assert.Equal("30", Colonne(f, "Column_HANDLE")("PRISE"))
+                   ' Lignes partagées par l'attribut REFERENCE : une référence de même valeur (S2 en (100,100))
+                   Assert.Equal({"33", "37"}, {Colonne(f, "Column_HANDLE")("INTER $S1$"), Colonne(f, "Column_HANDLE")("INTER $S2$")})
                    Assert.Equal(Panneau(f).Size, CType(Ligne(f, "GAINE").Cells("Column_IMAGE").Value, Drawing.Bitmap).Size)
                    Assert.Equal(14, Entites(f.db, "*Model_Space").Count)
                    Dim Vue = CType(Champ(f, "hDevice"), Teigha.GraphicsSystem.LayoutHelperDevice).ActiveView
                    Selectionner(f, "ECLAIRAGE", "Column_Quantité")
                    f.AfficherBlocToolStripMenuItem.PerformClick()
                    Assert.Equal(200.0, Vue.Target.Y)
+                   Selectionner(f, "INTER $S2$", "Column_Quantité")
+                   f.AfficherBlocToolStripMenuItem.PerformClick()
+                   Assert.InRange(Vue.Target.X, 100, 106)
                    Selectionner(f, "GAINE", "Column_IMAGE")
                    GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView_Nomenclature, {New DataGridViewCellEventArgs(1, Ligne(f, "GAINE").Index)})
                    Vue = CType(Champ(f, "hDevice"), Teigha.GraphicsSystem.LayoutHelperDevice).ActiveView
