@@ -6,10 +6,9 @@ Imports Teigha.DatabaseServices
 ''' Onglets Insertion et Bâtiment, et menus de groupes du carnet, sur tests/data/Batiment.dwg :
 ''' groupes C1 (étiquette C1 tenant TD1, prises en (0,0), (3,4), (3,10), texte « Bureau 12 »),
 ''' C2 (étiquette C2 tenant TD2, deux luminaires), TEXTE (un texte seul) et VIDE (un luminaire, sans
-''' étiquette), deux
-''' spots hors groupe, axes Y = 80 et 40, balises (0,-10) TD1 15, (100,0) TD2 40cm, (2,2) sans
-''' tenant 5.5, échelle 1 et hauteur « 4.2 m » ; puissance des luminaires 50.5, hauteur des
-''' prises 1.5 : en culture française, 4.2 compte pour 4 (entier) et 50.5 pour 50,5.
+''' étiquette), deux spots hors groupe, axes Y = 80 et 40, balises (0,-10) TD1 15, (100,0) TD2 40cm,
+''' (2,2) sans tenant 5.5, échelle 1 et hauteur « 4.2 m » ; puissance des luminaires 50.5, hauteur
+''' des prises 1.5 : en culture française, 4.2 compte pour 4 (entier) et 50.5 pour 50,5.
 ''' </summary>
 Public Class InsertionTests
     Implements IDisposable
