@@ -183,8 +183,8 @@ Public Class Class_BD_Schema
     End Function
     ''' <summary>
     ''' Exact match, case-insensitive since both sides are uppercased. Every listed name ends in a
-    ''' phase digit from 0 to 4, so a name ending in _5 (as Str_Nom_bloc_RACCORDEMENT builds for Tri
-    ''' TNC-TNS) returns False. A new connection label or digit needs its rows added here.
+    ''' phase digit from 0 to 5, the digits Str_Nom_bloc_RACCORDEMENT builds (5 for Tri TNC-TNS). A
+    ''' new connection label or digit needs its rows added here.
     ''' </summary>
     Function Bool_test_bloc_RACCORDEMENT(ByVal Str_Nom_bloc As String) As Boolean
         '***********************************************
@@ -200,44 +200,52 @@ Public Class Class_BD_Schema
         Table_bloc_racc.Rows.Add("RAC_BORNES_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_5")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_0")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_1")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_5")
         Table_bloc_racc.Rows.Add("RAC_RENVOIS_0")
         Table_bloc_racc.Rows.Add("RAC_RENVOIS_1")
         Table_bloc_racc.Rows.Add("RAC_RENVOIS_2")
         Table_bloc_racc.Rows.Add("RAC_RENVOIS_3")
         Table_bloc_racc.Rows.Add("RAC_RENVOIS_4")
+        Table_bloc_racc.Rows.Add("RAC_RENVOIS_5")
         Table_bloc_racc.Rows.Add("RAC_AUCUN_0")
         Table_bloc_racc.Rows.Add("RAC_AUCUN_1")
         Table_bloc_racc.Rows.Add("RAC_AUCUN_2")
         Table_bloc_racc.Rows.Add("RAC_AUCUN_3")
         Table_bloc_racc.Rows.Add("RAC_AUCUN_4")
+        Table_bloc_racc.Rows.Add("RAC_AUCUN_5")
 
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_0")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_1")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_5")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_0")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_1")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_+_P._TENSION_TYPE_2_5")
 
         Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_0")
         Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_1")
         Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_TYPE_2_5")
 
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_0")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_1")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_2")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_3")
         Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_4")
+        Table_bloc_racc.Rows.Add("RAC_BORNES_+_BAES_TYPE_2_5")
 
         For ii As Integer = 0 To Table_bloc_racc.Rows.Count - 1
             Dim nom_element As String = Table_bloc_racc.Rows(ii).Item("Element").ToString

@@ -96,8 +96,8 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
             For i = 0 To MyDatagridview.RowCount - 1                         ' On balaye toutes les lignes du datagridview
                Form_DRANERO_BrasaNix.Progress_Bar_UP()
                ' Rows are matched on the handle text, and only the first grid row with that handle
-               ' is updated.
-               If MyDatagridview.Item("HANDLE", i).Value.ToString = Str_Valeur_Cellule Then     ' Lorsqu'on a trouver la ligne qui a le meme repere
+               ' is updated. An empty handle cell reads as "" and matches no sheet row.
+               If CStr(MyDatagridview.Item("HANDLE", i).Value) = Str_Valeur_Cellule Then     ' Lorsqu'on a trouver la ligne qui a le meme repere
                   ' A grid value is written only where it differs from the sheet. Sheet column 4
                   ' is never read back.
                   If (MyDatagridview.Item("POSITION_X", i).Value = oSheet.Cells(1 + Int_Balayage, 2).Value) = False Then

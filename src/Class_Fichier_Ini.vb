@@ -33,6 +33,7 @@ Public Class Class_Fichier_Ini
             mainDoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
         Catch ex As Exception
             MsgBox(ex.Message)
+            Return mystring
         End Try
         ' GetElementsByTagName matches at any depth under the root, not only direct children.
         Dim mylst As XmlNodeList = mainDoc.DocumentElement.GetElementsByTagName(Str_NOEUD)
@@ -108,6 +109,11 @@ Public Class Class_Fichier_Ini
         mainDoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
 
         Dim mylst As XmlNodeList = mainDoc.DocumentElement.GetElementsByTagName(Str_NOEUD)
+        ' A missing section is created under the root, as the single-value save does.
+        If mylst.Count = 0 Then
+            mainDoc.DocumentElement.AppendChild(mainDoc.CreateElement(Str_NOEUD))
+            mylst = mainDoc.DocumentElement.GetElementsByTagName(Str_NOEUD)
+        End If
         Dim Trouve As Boolean = False
         Dim i As Integer = 0
         ' RemoveAll clears children and attributes of every matching section. The new entries then
@@ -174,6 +180,11 @@ Public Class Class_Fichier_Ini
         mainDoc.Load(Myclass_logiciel.Path_myplsbrasanix_ini)
 
         Dim mylst As XmlNodeList = mainDoc.DocumentElement.GetElementsByTagName(Str_NOEUD)
+        ' A missing section is created under the root, as the single-value save does.
+        If mylst.Count = 0 Then
+            mainDoc.DocumentElement.AppendChild(mainDoc.CreateElement(Str_NOEUD))
+            mylst = mainDoc.DocumentElement.GetElementsByTagName(Str_NOEUD)
+        End If
         Dim i As Integer = 0
         For Each itemsousbalise As XmlElement In mylst
             itemsousbalise.RemoveAll()

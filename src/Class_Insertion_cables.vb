@@ -3579,10 +3579,12 @@ Public Class Class_Insertion_cables
                                                     'vérifie si le bloc comporte dans la colonne description le texte recherché dans le tableau DRANERO_DESCRIPTION
                                                     'SI LE BLOC EST DYNAMIQUE VERIFIE SON NOM
 
-                                                    Dim str_nom As String = Bloc.Name
-                                                    ' The true name is read from the reference's own
-                                                    ' XData here, while the description check reads
-                                                    ' XData on the definitions.
+                                                    ' A dynamic reference is named after its dynamic
+                                                    ' definition, not its anonymous name.
+                                                    Dim str_nom As String
+                                                    Using Class_DRANERO_Teigha As New Class_DRANERO_Teigha
+                                                        str_nom = Class_DRANERO_Teigha.Str_True_Name_Bloc_Dynamique(Trans, Bloc)
+                                                    End Using
                                                     If InStr(str_nom, "*") Then
 
                                                         Dim rbuf As Teigha.DatabaseServices.ResultBuffer = Bloc.XData

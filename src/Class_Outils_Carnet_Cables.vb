@@ -289,6 +289,8 @@ Public Class Class_Outils_Carnet_Cables
         ' The number is held as a string and still used in arithmetic and in the "> 24" test
         ' through VB implicit conversion. Its text form is what goes into the mark.
         Dim Str_NUmero As String = My_Form_Repere.NumericUpDown_Position_1.Value
+        Dim Reconstruire_repere, v_repere_0 As String
+        Reconstruire_repere = ""
         'Pour toutes les lignes du datagridview
         For i = 0 To DataGridView_Carnet_Cables.Rows.Count - 1
 
@@ -303,16 +305,13 @@ Public Class Class_Outils_Carnet_Cables
             Next
 
             If bool_trouver Then
-                Dim Reconstruire_repere, v_repere_0 As String
-                Reconstruire_repere = ""
                 v_repere_0 = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
                 ' Column_Puissance is read as an Integer and used here as the number of marks to
                 ' generate for the row, not as a power value.
                 Dim int_quantitee As Integer = DataGridView_Carnet_Cables.Item("Column_Puissance", i).Value
 
-                ' Reconstruire_repere is always empty at this point, so this branch always runs.
-                ' The letter and number therefore carry on from one selected row into the next
-                ' instead of restarting per row or per cabinet.
+                ' Reconstruire_repere holds the cabinet of the previous selected row. The letter and
+                ' number carry on within a cabinet and restart at A-1 when the cabinet changes.
                 If Reconstruire_repere = "" Then
                     Reconstruire_repere = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
                 ElseIf Not v_repere_0 = Reconstruire_repere Then
@@ -424,12 +423,12 @@ Public Class Class_Outils_Carnet_Cables
         Dim v1 As String = ""
         Dim v2 As Integer = 0
         ' The counter starts one below the typed value so that the first increment yields the
-        ' typed value. Typing 5 numbers the first processed cell 005, the next 006.
-        Dim v3 As String = My_Form_Repere.TextBox_Incrementé_2.Text - 1
+        ' typed value. Typing 5 numbers the first processed row 005, the next 006; an empty box
+        ' counts as 0.
+        Dim v3 As String = Val(My_Form_Repere.TextBox_Incrementé_2.Text) - 1
 
-        'Pour toutes les cellules sélectionnées du datagridview
-        For j = 0 To DataGridView_Carnet_Cables.SelectedCells.Count - 1
-            Dim i As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(j).RowIndex
+        'Pour toutes les lignes des cellules sélectionnées du datagridview, une fois chacune et dans l'ordre du tri
+        For Each i As Integer In DataGridView_Carnet_Cables.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct.OrderBy(Function(r) r).ToList
             Form_DRANERO_BrasaNix.Progress_Bar_UP()
             Dim tmp_lettre As String = ""
             '----------------------------------------------------------------------------------------------------
@@ -448,13 +447,13 @@ Public Class Class_Outils_Carnet_Cables
                 'Si lettre vers lettre, incrementer une lettre à partir de la lettre dans la première case
                 '----------------------------------------------------------------------------------------------------
                 If My_Form_Repere.RadioButton_val1_lettre.Checked = True Then
-                    ' The letter state v0 carries over between cells. With an empty start the
-                    ' first cell gets "A", then "B", and so on.
+                    ' The letter state v0 carries over between rows. With an empty start the
+                    ' first row gets "A", then "B", and so on.
                     tmp_lettre = IncrementString(v0)
                     v0 = tmp_lettre
                 ElseIf My_Form_Repere.RadioButton_val1_numero.Checked = True Then
                     ' The numeric first part starts from 0 on every call, so the first processed
-                    ' cell gets 1.
+                    ' row gets 1.
                     tmp_lettre = v2 + 1
                     v2 = tmp_lettre
                 Else
@@ -1340,9 +1339,9 @@ Exit_loop:
                         ' InStr finds the prefix anywhere in the name, not only at the start.
                         Dim int_caractere_verifier As Integer = InStr(btr.Name, "DRANERO_CARNET_CABLES_")
                         If int_caractere_verifier Then
-                            ' What is left after removing the prefix is converted to an Integer by
-                            ' VB implicit conversion.
-                            Dim int_caractere_verifier2 As Integer = Replace(btr.Name, "DRANERO_CARNET_CABLES_", "")
+                            ' What is left after removing the prefix is read as a number by Val, so
+                            ' a name whose rest is not numeric counts as 0.
+                            Dim int_caractere_verifier2 As Integer = Val(Replace(btr.Name, "DRANERO_CARNET_CABLES_", ""))
                             If int_caractere_verifier2 > index_max Then
                                 index_max = int_caractere_verifier2
                             End If

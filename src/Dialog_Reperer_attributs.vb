@@ -60,9 +60,9 @@ Public Class Dialog_Reperer_attributs
         Else
             If Me.RadioButton_val2_numero.Checked = True Then
                 ValeurIncrement2 = Me.TextBox_Incrementé_2.Text
-                ' String plus number here is numeric addition, not concatenation. For example,
-                ' "041" + 1 gives "42".
-                Dim ValeurSuivante As String = Me.TextBox_Incrementé_2.Text + 1
+                ' Val gives the number of the text, 0 when the box is empty. For example, "041"
+                ' gives 42.
+                Dim ValeurSuivante As String = Val(Me.TextBox_Incrementé_2.Text) + 1
                 ' Pads the next value to three digits: "8" becomes "008" and "42" becomes "042".
                 ' Values of three digits or more are left as they are.
                 If ValeurSuivante.Count = 1 Then

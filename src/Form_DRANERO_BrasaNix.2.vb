@@ -384,11 +384,6 @@ Partial Public Class Form_DRANERO_BrasaNix
     '=======================================================================
     '=======================================================================
     '=======================================================================
-    Private Sub TreeView_Liste_BeforeExpand(sender As Object, e As TreeViewCancelEventArgs) Handles TreeView_Liste.BeforeExpand
-        ' Every expansion request that raises this event is cancelled, so the tree nodes stay
-        ' collapsed.
-        e.Cancel = True
-    End Sub
     '=======================================================================
     '=======================================================================
     '=======================================================================

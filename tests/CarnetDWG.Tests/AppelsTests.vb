@@ -44,16 +44,19 @@ Public Class AppelsTests
                        wb.Worksheet(1).Cell("G3").Value = "P9"
                        wb.Save()
                    End Using
+                   ' Une ligne sans handle ne reçoit rien de la feuille
+                   g.Rows.Insert(0, Nothing, "0", "0", "PRISE", "7", "ELEC", "P0")
                    Using Excel As New CarnetDWG.Class_DRANERO_Excel
                        Excel.Importer_ATTRIBUTS_depuis_excel(g, Str_classeur)
                    End Using
-                   Assert.Equal({"ECLAIRAGE", "P9", "ELEC", "P1"}, {g("LAYER", 1).Value, g("REPERE", 1).Value, g("LAYER", 0).Value, g("REPERE", 0).Value})
+                   Assert.Equal({"ECLAIRAGE", "P9", "ELEC", "P1", "P0"}, {g("LAYER", 2).Value, g("REPERE", 2).Value, g("LAYER", 1).Value, g("REPERE", 1).Value, g("REPERE", 0).Value})
                End Sub)
     End Sub
 
     <Fact>
     Public Sub Valeurs_listes_et_grilles_du_fichier_de_parametres()
-        Avec_ini("<DRANERO><SOCIETE><INFO-SOCIETE-NOM>A</INFO-SOCIETE-NOM></SOCIETE><CARNET-CABLES-MYBLOC/></DRANERO>",
+        ' Les sections de la liste et de la grille manquent : leur enregistrement les crée
+        Avec_ini("<DRANERO><SOCIETE><INFO-SOCIETE-NOM>A</INFO-SOCIETE-NOM></SOCIETE></DRANERO>",
                  Sub()
                      Dim Ini As New CarnetDWG.Class_Fichier_Ini
                      Ini.Function_Save_Valeur_Fichier_INI_XML("SOCIETE", "INFO-SOCIETE-NOM", "Elec SA")
@@ -64,10 +67,10 @@ Public Class AppelsTests
 
                      Dim Liste As New ListBox
                      Liste.Items.AddRange({"REF", "REFERENCE"})
-                     Ini.Function_Save_Listbox_Fichier_INI_XML("MAC", Liste)
-                     Ini.Function_Read_Listbox_Fichier_INI_XML("MAC", Liste)
+                     Ini.Function_Save_Listbox_Fichier_INI_XML("NOMENCLATURE-ATT-REFERENCE", Liste)
+                     Ini.Function_Read_Listbox_Fichier_INI_XML("NOMENCLATURE-ATT-REFERENCE", Liste)
                      Assert.Equal({"REF", "REFERENCE"}, Liste.Items.Cast(Of String))
-                     Assert.Equal({True, False}, {Ini.Function_Bool_Valeur_Fichier_INI_XML("MAC", "REF"), Ini.Function_Bool_Valeur_Fichier_INI_XML("MAC", "0011")})
+                     Assert.Equal({True, False}, {Ini.Function_Bool_Valeur_Fichier_INI_XML("NOMENCLATURE-ATT-REFERENCE", "REF"), Ini.Function_Bool_Valeur_Fichier_INI_XML("MAC", "REF")})
 
                      Dim g As New DataGridView With {.AllowUserToAddRows = False}
                      g.Columns.Add("Column_Attribut", "")

@@ -150,19 +150,29 @@ Public Class CarnetTests
         Sur_UI(Sub()
                    ' Les repères vont dans les étiquettes de l'espace objet, même depuis une présentation
                    f.ToolStripComboBox_Liste_presentation.Text = "Layout1"
+                   ' Deux cellules par ligne : chaque ligne est repérée une fois, dans l'ordre du tableau
                    Selectionner(f.DataGridView_Carnet_Cables, "Column_Reperer", 0, 1, 2, 3)
+                   For i = 0 To 3
+                       f.DataGridView_Carnet_Cables("Column_Section", i).Selected = True
+                   Next
+                   ' Case du numéro vidée : l'exemple compte à partir de 0
+                   Using d As New Dialog_Reperer_attributs
+                       d.TextBox_Incrementé_2.Text = ""
+                       d.RadioButton_val2_numero.Checked = True
+                       Assert.EndsWith("001", d.Label_exemple_2.Text)
+                   End Using
                End Sub)
         Avec_fenetres(Sub() f.ToolStripMenuItem_CARNET_CABLE_Reperer_automatiquement.PerformClick(),
                       Sub(Boite)
                           Dim d = CType(Boite, Dialog_Reperer_attributs)
                           d.RadioButton_val1_lettre.Checked = True
+                          d.TextBox_Incrementé_2.Text = ""
                           d.RadioButton_val2_numero.Checked = True
-                          d.TextBox_Incrementé_2.Text = "1"
                           d.TextBox_Texte_1.Text = "-"
                       End Sub)
         Sur_UI(Sub() f.Enregistrer_dessin())
-        Dim Reperes = {"A-001", "B-002", "C-003", "D-004"}
-        Sur_UI(Sub() Assert.Equal(Reperes, Colonne(f.DataGridView_Carnet_Cables, "Column_Reperer").OrderBy(Function(r) r)))
+        Dim Reperes = {"A-000", "B-001", "C-002", "D-003"}
+        Sur_UI(Sub() Assert.Equal(Reperes, Colonne(f.DataGridView_Carnet_Cables, "Column_Reperer")))
         Assert.Equal(Reperes, Attributs(Str_fichier, "DRANERO_Repere_cable_T").Select(Function(a) a("REPERE")).OrderBy(Function(r) r))
     End Sub
 
@@ -200,13 +210,14 @@ Public Class CarnetTests
         Dim f = Carnet(Str_fichier)
         Sur_UI(Sub()
                    f.DataGridView_Carnet_Cables("Column_Puissance", 0).Value = "3"
-                   Selectionner(f.DataGridView_Carnet_Cables, "Column_Reperer", 0)
+                   f.DataGridView_Carnet_Cables("Column_Puissance", 2).Value = "1"
+                   Selectionner(f.DataGridView_Carnet_Cables, "Column_Reperer", 0, 2)
                End Sub)
         Avec_fenetres(Sub() f.RepérerLesCellulesSélectionnéesVDIToolStripMenuItem.PerformClick(),
                       Sub(Boite) CType(Boite, Dialog_Repere_VDI).NumericUpDown_Position_1.Value = 23)
         Sur_UI(Sub()
-                   ' 24 numéros par lettre, un "#" par tiers de la quantité
-                   Assert.Equal({" TD1-A-23#TD1-A-24#TD1-B-1", "Eclairage hall #  # "}, Colonne(f.DataGridView_Carnet_Cables, "Column_Description").Take(2))
+                   ' 24 numéros par lettre, un "#" par tiers de la quantité ; A-1 à chaque nouvelle armoire
+                   Assert.Equal({" TD1-A-23#TD1-A-24#TD1-B-1", "Eclairage hall #  # ", " TD2-A-1"}, Colonne(f.DataGridView_Carnet_Cables, "Column_Description").Take(3))
                    f.Enregistrer_dessin()
                End Sub)
         Dim Etiquette = Attributs(Str_fichier, "DRANERO_Repere_cable_T")(0)
@@ -363,6 +374,8 @@ Public Class CarnetTests
     <Fact>
     Public Sub Inserer_le_carnet_dans_le_dessin_puis_le_mettre_a_jour()
         Dim Str_fichier = Copie("Carnet.dwg")
+        ' Un bloc du préfixe des carnets sans numéro ne compte pas
+        IO.File.WriteAllText(Str_fichier, IO.File.ReadAllText(Str_fichier).Replace("OBJECT BlockTableRecord 1B 1", "OBJECT BlockTableRecord FFF0 1" & vbLf & "N=DRANERO_CARNET_CABLES_ANCIEN" & vbLf & "OBJECT BlockTableRecord 1B 1"))
         Dim f = Carnet(Str_fichier)
         Sur_UI(Sub()
                    f.ToolStripMenuItem_insertion_carnet_cables.PerformClick()

@@ -48,14 +48,14 @@ Public Class InsertionTests
     End Sub
 
     ''' <summary>
-    ''' Copie de Batiment.dwg ouverte, carnet vidé (Actualiser_Datagridview_cables ajoute ses lignes à
-    ''' celles déjà là) puis onglet Insertion actualisé.
+    ''' Copie de Batiment.dwg (ou le dessin donné) ouverte, carnet vidé (Actualiser_Datagridview_cables
+    ''' ajoute ses lignes à celles déjà là) puis onglet Insertion actualisé.
     ''' </summary>
-    Private Shared Function Batiment() As Form_DRANERO_BrasaNix
+    Private Shared Function Batiment(Optional Str_fichier As String = Nothing) As Form_DRANERO_BrasaNix
         While Reponses.TryDequeue(Nothing)
         End While
         Bool_actif = True
-        Dim f = Ouvrir(Copie("Batiment.dwg"))
+        Dim f = Ouvrir(If(Str_fichier, Copie("Batiment.dwg")))
         Sur_UI(Sub()
                    If Minuteur Is Nothing Then
                        Minuteur = New Timer With {.Interval = 50, .Enabled = True}
@@ -132,6 +132,9 @@ Public Class InsertionTests
                    Assert.Contains("Repère cable : C1 - Description : Bureau", f.TreeView_Liste.Nodes("C1").Text)
                    Assert.Equal("ETIQUETTE CABLE", f.TreeView_Liste.Nodes("C1").Nodes(0).Text)
                    Assert.Empty(f.TreeView_Liste.Nodes("VIDE").Nodes)
+                   ' Un groupe s'ouvre sur ses éléments
+                   f.TreeView_Liste.Nodes("C1").Expand()
+                   Assert.True(f.TreeView_Liste.Nodes("C1").IsExpanded)
                    Assert.Equal({40.0, 80.0}, Colonne(f.DataGridView_Axe, "Column_Axe_Point"))
                    Assert.Equal({15.0, 40.0, 5.5}, Colonne(f.DataGridView_Balise, "Column_Balise_Distance"))
                    Assert.Equal("1", f.TextBox_Echelle.Text)
@@ -208,7 +211,10 @@ Public Class InsertionTests
 
     <Fact>
     Public Sub Sous_etiquettes_des_lignes_et_du_groupe_selectionnes()
-        Dim f = Batiment()
+        ' Prises en bloc dynamique : leurs références portent un nom anonyme
+        Dim Str_fichier = Copie("Batiment.dwg")
+        IO.File.WriteAllText(Str_fichier, IO.File.ReadAllText(Str_fichier).Replace("#DESC#Prise de courant" & vbLf, "#DESC#Prise de courant" & vbLf & "DP=Distance|0|D:0" & vbLf))
+        Dim f = Batiment(Str_fichier)
         Repondre(Of Form_Inserer_Bloc)(Sub(d) d.Button1.PerformClick())
         Sur_UI(Sub()
                    Selectionner(f, "C1")

@@ -36,6 +36,10 @@ Public Class SchemaTests
                            Assert.Contains(g(c, 0).Value, CType(g.Columns(c), DataGridViewComboBoxColumn).Items.Cast(Of Object))
                            Assert.Contains(g(c, 1).Value, CType(g.Columns(c), DataGridViewComboBoxColumn).Items.Cast(Of Object))
                        Next
+                       ' Le bloc de raccordement d'un départ Tri TNC-TNS est reconnu comme les autres.
+                       Using Schema As New CarnetDWG.Class_BD_Schema
+                           Assert.True(Schema.Bool_test_bloc_RACCORDEMENT(Schema.Str_Nom_bloc_RACCORDEMENT("Bornes", g("TYPE_PROTECTION", 1).Value)))
+                       End Using
                    End Using
                End Sub)
     End Sub
