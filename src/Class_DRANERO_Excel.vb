@@ -73,10 +73,12 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
 
    Public Sub Importer_ATTRIBUTS_depuis_excel(ByRef MyDatagridview As DataGridView, ByVal adresse_open_excel As String)
       ' With On Error Resume Next a failing call is skipped and the next line runs, so a missing
-      ' column name or an unreadable cell does not stop the import.
+      ' column name or an unreadable cell does not stop the import. A workbook that cannot be
+      ' opened stops it with the error.
       On Error Resume Next
 
       oWB = oXL.Workbooks.Open(adresse_open_excel)
+      If Err.Number <> 0 Then MsgBox(Err.Description, MsgBoxStyle.Information, "DRANERO-BRASANIX") : Exit Sub
       oXL.Visible = False
       oXL.UserControl = False
       oSheet = oWB.ActiveSheet
@@ -168,7 +170,7 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
             Flag_Stop_fin_programme = False
 
             For i = 0 To MyDatagridview.RowCount - 1                         ' On balaye toutes les lignes du datagridview
-               If MyDatagridview.Item("Column_Handel", i).Value.ToString = Str_Valeur_Cellule Then     ' Lorsqu'on a trouver la ligne qui a le meme repere
+               If CStr(MyDatagridview.Item("Column_Handel", i).Value) = Str_Valeur_Cellule Then     ' Lorsqu'on a trouver la ligne qui a le meme repere
                   ' Columns 1 to 9 map to the same grid columns the export writes. X, Y, layer and
                   ' colour are not read back.
                   If (MyDatagridview.Item("Column_Reperer", i).Value = oSheet.Cells(11 + Int_Balayage, 1).Value) = False Then

@@ -1527,8 +1527,8 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                     If Not Str_Texte_model(int_i) = "}" Then
                         If Str_Texte_model(int_i - 1) = ";" Then
                             ' A character after ";" that is directly followed by a backslash
-                            ' starts no run and is not copied.
-                            If Not Str_Texte_model(int_i + 1) = "\" Then
+                            ' starts no run and is not copied. The last character is copied.
+                            If int_i = Str_Texte_model.Length - 1 OrElse Not Str_Texte_model(int_i + 1) = "\" Then
 
                                 For int_ii As Integer = int_i To (Str_Texte_model.Length - 1)
                                     If Not Str_Texte_model(int_ii) = "\" Then

@@ -716,7 +716,9 @@ Public Class Class_Insertion_cables
                 End Using
                 Trans.Commit()
             End Using
-        Catch
+        Catch runEx As Exception
+            ' The insertion failure, such as a block missing from the drawing, is shown.
+            MsgBox(runEx.Message)
         End Try
 
       
@@ -1158,6 +1160,7 @@ Public Class Class_Insertion_cables
         SystemObjects.DynamicLinker.LoadApp("GripPoints", False, False)
 
         Dim BR_ID, BR_ID2 As ObjectId
+        Dim Bool_cable_explose As Boolean = False
 
 
         'AJOUTER LE BLOC BLOC COPIER ET FAIRE LA ROTATION 
@@ -1308,10 +1311,13 @@ Public Class Class_Insertion_cables
 
                 End Using
                 Trans.Commit()
+                Bool_cable_explose = True
             End Using
         Catch
         End Try
 
+        ' Without an exploded cable, the last entity of model space is not this cable's polyline.
+        If Not Bool_cable_explose Then Exit Sub
 
         'predre le polyline
         'ajouter lelayer 

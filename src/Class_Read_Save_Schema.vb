@@ -125,6 +125,7 @@ Public Class Class_Read_Save_Schema
                         Catch
                         End Try
                     End While
+                    recEnum.Dispose()
                 End Using
             Finally
                 ' The block table is released even when opening model space or scanning it throws.

@@ -128,6 +128,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                 MsgBox("Traitement terminé", MsgBoxStyle.Information, "DRANERO BRASANIX")
 
             End If
+            my_form_inserer_bloc.Dispose()
 
             TreeView_Liste.Visible = True
             TreeView_Liste.ResumeLayout()
@@ -523,6 +524,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                         ' previously handled row are not chained into this cable.
                         DataGridView_Blocs.Rows.Clear()
                         my_form_info_groupe.Load_Informations(db, DataGridView_Carnet_Cables, column_index)
+                        my_form_info_groupe.Dispose()
 
                         Dim groupe_selectionner As String = Class_Insertion_cable.Nom_du_groupe_de_letiquette(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", column_index).Value, String))
 

@@ -415,8 +415,8 @@ Partial Public Class Form_DRANERO_BrasaNix
     End Sub
 
     Private Sub ToolStripTextBox_Numero_KeyPress(sender As Object, e As KeyPressEventArgs)
-        ' Only characters that Char.IsDigit accepts reach the box; all others are swallowed.
-        e.Handled = Not Char.IsDigit(e.KeyChar)
+        ' Only digits and control keys such as Backspace reach the box; all others are swallowed.
+        e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar)
     End Sub
     '--------------------------------------------------------------------------------------
 

@@ -32,15 +32,15 @@ Partial Public Class Form_DRANERO_BrasaNix
 
     Private Sub ToolStripMenuItem_NOVA_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_NOVA.Click
         ' A checked item is simply unchecked. When checking it, the item is already checked before
-        ' the warning appears, and the answer leaves it checked.
+        ' the warning appears, and Cancel unchecks it again.
         If ToolStripMenuItem_NOVA.Checked = True Then
             ToolStripMenuItem_NOVA.Checked = False
         Else
             ToolStripMenuItem_NOVA.Checked = True
             Dim reponse As MsgBoxResult
             reponse = MsgBox("Attention merci de s'assurer que le début du nom du bloc ( nom du bloc avant _xxxxxxxx ) est différent pour chaque réference", vbOKCancel, "DRANERO-BrasaNix - Important")
-            If reponse = MsgBoxResult.Ok Then
-                ToolStripMenuItem_NOVA.Checked = True
+            If reponse <> MsgBoxResult.Ok Then
+                ToolStripMenuItem_NOVA.Checked = False
             End If
         End If
         ' Neither option rebuilds the grid here. They only affect the next import, hence the
@@ -142,7 +142,7 @@ Partial Public Class Form_DRANERO_BrasaNix
                             If bool_image_crée = False Then
                                 Dim retour As MsgBoxResult
                                 retour = Proposer_Enregistrement()
-                                If retour = MsgBoxResult.Cancel Then Arret_Progress_bar() : Exit Sub
+                                If retour = MsgBoxResult.Cancel Then Class_DRANERO_teigha.Effacer_dossier_temp(Path_Temp_DRANERO_Dossier) : Arret_Progress_bar() : Exit Sub
                                 Mise_a_jour_image_datagridview()
                             End If
 

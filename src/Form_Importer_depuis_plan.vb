@@ -179,7 +179,8 @@ Public Class Form_Importer_depuis_plan
             ' section, type, description, puissance, longueur, commentaire, then tenant last,
             ' unlike the grid's column order.
             Dim obj(7) As Object
-            Dim i = Me.DataGridView_Carnet_Cables.SelectedCells.Item(0).RowIndex
+            ' The row is the one of the cell the mouse was pressed on and now leaves.
+            Dim i = e.RowIndex
 
 
             obj(0) = Me.DataGridView_Carnet_Cables.Item("Column_Reperer", i).Value
@@ -203,7 +204,8 @@ Public Class Form_Importer_depuis_plan
     End Sub
 
     Private Sub DataGridView_Carnet_Cables_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView_Carnet_Cables.CellMouseDown
-        bool_click_bouton_down = True
+        ' A press on a header starts no drag.
+        bool_click_bouton_down = e.RowIndex >= 0
     End Sub
 
     Private Sub DataGridView_Carnet_Cables_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView_Carnet_Cables.CellMouseUp

@@ -327,9 +327,13 @@ Public Class CarnetTests
             Feuille.Cell(12, 6).Value = "Hall et couloir"
             Classeur.Save()
         End Using
-        Sur_UI(Sub() f.OpenFileDialog_Excel.FileName = Str_xlsx)
+        Sur_UI(Sub()
+                   f.OpenFileDialog_Excel.FileName = Str_xlsx
+                   ' Une ligne sans handle en tête ne reçoit rien du classeur
+                   f.DataGridView_Carnet_Cables.Rows.Insert(0, 1)
+               End Sub)
         Avec_fenetres(Sub() f.ToolStripMenuItem8.PerformClick())
-        Sur_UI(Sub() Assert.Equal({"Prises bureau #  # ", "Hall et couloir"}, Colonne(f.DataGridView_Carnet_Cables, "Column_Description").Take(2)))
+        Sur_UI(Sub() Assert.Equal({Nothing, "Prises bureau #  # ", "Hall et couloir"}, Colonne(f.DataGridView_Carnet_Cables, "Column_Description").Take(3)))
     End Sub
 
     <Fact>
