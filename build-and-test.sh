@@ -7,6 +7,8 @@ dotnet build tests/CarnetDWG.Tests/CarnetDWG.Tests.vbproj -nologo -v q -clp:Erro
 export XDG_CONFIG_HOME="$(mktemp -d)"
 # Culture française, celle des utilisateurs : les conversions de nombres du programme la supposent.
 export LANG=fr_FR.UTF-8 LC_ALL=fr_FR.UTF-8
-MONO_IOMAP=all xvfb-run -a mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
+# Écran virtuel propre à ce lancement : numéro tiré loin de :99, que d'autres Xvfb de la machine prennent,
+# sans contrôle d'accès, et ses messages d'erreur affichés.
+MONO_IOMAP=all xvfb-run -a -n $((100 + RANDOM % 800)) -e /dev/stderr -s "-ac -screen 0 1280x1024x24" mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
   tests/CarnetDWG.Tests/bin/Debug/net48/CarnetDWG.Tests.dll -parallel none -noshadow | tee tests/CarnetDWG.Tests/bin/resultats.log
 awk '/Total:/ { gsub(",", ""); print $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed, " $9 " skipped" }' tests/CarnetDWG.Tests/bin/resultats.log
