@@ -769,14 +769,14 @@ Public Class Class_BD_Schema
     ''' Tri TNC-TNS is encoded 4, the same digit as Tétra, so both give the same accessory block
     ''' name.
     ''' </summary>
-    Function Str_Nom_bloc_ACCESSOIRE_PROTECTION(ByVal Str_Datagridivew_valeur_Apres_prot As String, ByVal type_protection As String) As String
+    Function Str_Nom_bloc_ACCESSOIRE_PROTECTION(ByVal Str_Datagridivew_valeur_Accessoire As String, ByVal type_protection As String) As String
         'renvoi le nom_bloc en fonction des informations portées par:
         '- protection
 
-        If Str_Datagridivew_valeur_Apres_prot = "" Then
+        If Str_Datagridivew_valeur_Accessoire = "" Then
             Return ""
         End If
-        Dim Element_bloc_ = Str_Mise_en_forme_element_ACCESSOIRE_protection(Str_Datagridivew_valeur_Apres_prot)
+        Dim Element_bloc_ = Str_Mise_en_forme_element_ACCESSOIRE_protection(Str_Datagridivew_valeur_Accessoire)
         Dim suffixe As String = ""
 
         If type_protection = "Mono" Then suffixe = "2"

@@ -496,14 +496,14 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
    ''' Keeps every digit wherever it stands and turns both , and . into a point, while letters and
    ''' spaces are dropped. Example: "2,2 kW" gives "2.2".
    ''' </summary>
-   Private Function Valeur_numeric_puissance(ByVal Str_Repere As String) As String
+   Private Function Valeur_numeric_puissance(ByVal Str_Puissance As String) As String
       Dim Str_Combine As String = ""
-      For i = 0 To Str_Repere.Count - 1
-         If (IsNumeric(Str_Repere(i))) Then
-            Str_Combine = Str_Combine & Str_Repere(i)
-         ElseIf Str_Repere(i) = "," Then
+      For i = 0 To Str_Puissance.Count - 1
+         If (IsNumeric(Str_Puissance(i))) Then
+            Str_Combine = Str_Combine & Str_Puissance(i)
+         ElseIf Str_Puissance(i) = "," Then
             Str_Combine = Str_Combine & "."
-         ElseIf Str_Repere(i) = "." Then
+         ElseIf Str_Puissance(i) = "." Then
             Str_Combine = Str_Combine & "."
          End If
       Next
@@ -714,13 +714,13 @@ Public Class Class_DRANERO_Excel : Implements IDisposable
       oXL.Visible = False
       oXL.UserControl = False
 
-      Dim oWB As Microsoft.Office.Interop.Word.Documents = WordApp.Documents
+      Dim oDocuments As Microsoft.Office.Interop.Word.Documents = WordApp.Documents
 
       Dim oDoc As Microsoft.Office.Interop.Word.Document
       Dim flag_change As Boolean
 
       ' TRAVAIL SUR LE DOCUMENT
-      oDoc = oWB.Open(FileName:=Str_adresse_open)
+      oDoc = oDocuments.Open(FileName:=Str_adresse_open)
       ' Each row fills the next Nombre_etiquette occurrences of every ticked marker. Example: with
       ' 2 labels per cable and 3 rows, the first two #REPERE# get row 0, the next two row 1 and
       ' the last two row 2. The template therefore needs RowCount × Nombre_etiquette copies of

@@ -640,9 +640,9 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
     Public Function Verification_visiblite_bloc_dynamique(ByRef DataGridView_Nomenclature As DataGridView, id As ObjectId, ByVal Str_Nom_bloc As String, ByVal Bool_creer_dans_nomenclature As Boolean) As String
         Dim Str_Nom_bloc_final As String = Str_Nom_bloc
         Verification_visiblite_bloc_dynamique = Str_Nom_bloc_final
-        Dim Str_Nom_bloc_visiblite_bool As String = Valeur_Visiblite_bloc(id)
-        If Str_Nom_bloc_visiblite_bool <> "" Then
-            Str_Nom_bloc = Str_Nom_bloc + " #" + Str_Nom_bloc_visiblite_bool + "#"
+        Dim Str_Nom_bloc_visiblite As String = Valeur_Visiblite_bloc(id)
+        If Str_Nom_bloc_visiblite <> "" Then
+            Str_Nom_bloc = Str_Nom_bloc + " #" + Str_Nom_bloc_visiblite + "#"
         Else
             Exit Function
         End If
@@ -677,7 +677,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                 DataGridView_Nomenclature.Item("Column_Quantité", int_row).Value = 0
                 DataGridView_Nomenclature.Item("Column_Att_Quantite", int_row).Value = Bool_quantite_att_bool
                 DataGridView_Nomenclature.Item("Column_Att_Reference", int_row).Value = Bool_quantite_att_reference_bool
-                DataGridView_Nomenclature.Item("Column_Block_Dyn_Visiblite", int_row).Value = " #" + Str_Nom_bloc_visiblite_bool + "#"
+                DataGridView_Nomenclature.Item("Column_Block_Dyn_Visiblite", int_row).Value = " #" + Str_Nom_bloc_visiblite + "#"
 
             End If
         End If
@@ -751,19 +751,19 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
     ''' NOMENCLATURE-ATT-REFERENCE, or "" when there is none.
     ''' </summary>
     Friend Function Valeur_Attribut_Reference(ByRef id As ObjectId) As String
-        Dim Str_Valeur_Visiblite_bloc As String = ""
+        Dim Str_Valeur_Attribut_Reference As String = ""
         Using br As Teigha.DatabaseServices.BlockReference = id.GetObject(OpenMode.ForRead, False, True)
             Dim class_ini As New Class_Fichier_Ini
             For i As Integer = 0 To br.AttributeCollection.Count - 1
                 Using attRef As AttributeReference = br.AttributeCollection(i).GetObject(OpenMode.ForRead, False, True)
                     If class_ini.Function_Bool_Valeur_Fichier_INI_XML("NOMENCLATURE-ATT-REFERENCE", attRef.Tag) Then
-                        Str_Valeur_Visiblite_bloc = attRef.TextString
+                        Str_Valeur_Attribut_Reference = attRef.TextString
                         Exit For
                     End If
                 End Using
             Next
         End Using
-        Valeur_Attribut_Reference = Str_Valeur_Visiblite_bloc
+        Valeur_Attribut_Reference = Str_Valeur_Attribut_Reference
     End Function
     ''' <summary>
     ''' Str_nom_visiblite_bloc arrives in the stored form " #value#". The first two characters and
@@ -1177,11 +1177,11 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
 
                                                             Dim objId As ObjectId = objTrans.ObjectId()
 
-                                                            Using acBlkTblRec3 As BlockReference = objId.GetObject(OpenMode.ForWrite, False, True)
+                                                            Using acBlkRef As BlockReference = objId.GetObject(OpenMode.ForWrite, False, True)
                                                                 Dim str_nom_bloc As String = ""
-                                                                For int_i As Integer = 0 To acBlkTblRec3.AttributeCollection.Count - 1
+                                                                For int_i As Integer = 0 To acBlkRef.AttributeCollection.Count - 1
                                                                     ' open this AttributeReference 
-                                                                    objId = acBlkTblRec3.AttributeCollection(int_i)
+                                                                    objId = acBlkRef.AttributeCollection(int_i)
                                                                     Using acAttRef As AttributeReference = objId.GetObject(OpenMode.ForWrite, False, True)
                                                                         ' test for a certain tag
                                                                         If acAttRef.Tag = "NOM_BLOC" Then
@@ -1205,9 +1205,9 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                                                     End If
                                                                 Next
 
-                                                                For int_i As Integer = 0 To (acBlkTblRec3.AttributeCollection.Count - 1)
+                                                                For int_i As Integer = 0 To (acBlkRef.AttributeCollection.Count - 1)
                                                                     ' open this AttributeReference
-                                                                    objId = acBlkTblRec3.AttributeCollection(int_i)
+                                                                    objId = acBlkRef.AttributeCollection(int_i)
                                                                     Using acAttRef As AttributeReference = objId.GetObject(OpenMode.ForWrite, False, True)
                                                                         ' test for a certain tag
                                                                         If acAttRef.Tag = "DESCRIPTION-LIGNE1" Then
@@ -1286,7 +1286,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                 ' Same layout values as Creation_Nomenclature_ou_Legende_DWG. The
                                 ' first value is passed as the vertical offset of the first row,
                                 ' so redrawn tables line up with new ones.
-                                Const Int_Largeur_Titre As Double = 100.0#
+                                Const int_hauteur_titre As Double = 100.0#
                                 Const int_larg_colonne As Double = 500.0#
                                 Const int_hauteur_ligne As Double = 130.0#
 
@@ -1299,7 +1299,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                     str_Titre = "DRANERO_Legende_Description"
                                 End If
 
-                                Création_DWG_Insertion_Ligne_DWG(db, DataGridView_Nomenclature, bool_nomenclature, Int_Largeur_Titre, int_larg_colonne, int_hauteur_ligne, str_Titre, acBlkTblRec2)
+                                Création_DWG_Insertion_Ligne_DWG(db, DataGridView_Nomenclature, bool_nomenclature, int_hauteur_titre, int_larg_colonne, int_hauteur_ligne, str_Titre, acBlkTblRec2)
 
 
                             End Using
@@ -1753,9 +1753,9 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                                 ' and Y must be exactly equal.
                                                 If Position.X = retBlk.Position.X Then
                                                     If Position.Y = retBlk.Position.Y Then
-                                                        Dim rotmin = Math.Round(retBlk.Rotation, 2)
-                                                        Dim rotmax = Math.Round(Rotation, 2)
-                                                        If rotmin = rotmax Then
+                                                        Dim rot_bloc = Math.Round(retBlk.Rotation, 2)
+                                                        Dim rot_a_verifier = Math.Round(Rotation, 2)
+                                                        If rot_bloc = rot_a_verifier Then
                                                             If retBlk.ScaleFactors.X = Scale.X And retBlk.ScaleFactors.Y = Scale.Y Then
                                                                 Inserer_ligne_repere_doublon(db, retBlk.Position, retBlk.GeometricExtents)
                                                             End If
@@ -1785,13 +1785,13 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
     ''' editing "LAMP #Wall#" also updates "LAMP $A12$" and "LAMP".
     ''' </summary>
     Public Sub MAJ_ALL_BLOC_similaire_Info_descrption(ByRef DataGridView_Nomenclature As DataGridView, ByRef int_Row_edit As Integer)
-        Dim str_description As String = DataGridView_Nomenclature.Item("Column_Nom_Bloc", int_Row_edit).Value
-        str_description = Function_True_Name_Block(DataGridView_Nomenclature, str_description, int_Row_edit)
+        Dim str_nom_bloc_edit As String = DataGridView_Nomenclature.Item("Column_Nom_Bloc", int_Row_edit).Value
+        str_nom_bloc_edit = Function_True_Name_Block(DataGridView_Nomenclature, str_nom_bloc_edit, int_Row_edit)
         For int_i As Integer = 0 To (DataGridView_Nomenclature.Rows.Count - 1)
             If Not int_i = int_Row_edit Then
                 Dim str_name As String = DataGridView_Nomenclature.Item("Column_Nom_Bloc", int_i).Value
                 str_name = Function_True_Name_Block(DataGridView_Nomenclature, str_name, int_i)
-                If str_name = str_description Then
+                If str_name = str_nom_bloc_edit Then
                     DataGridView_Nomenclature.Item("Column_Nomenclature_Description", int_i).Value = DataGridView_Nomenclature.Item("Column_Nomenclature_Description", int_Row_edit).Value
 
                     DataGridView_Nomenclature.Item("Column_Nomenclature_Description_Visible", int_i).Value = DataGridView_Nomenclature.Item("Column_Nomenclature_Description_Visible", int_Row_edit).Value
@@ -1929,8 +1929,8 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
 
                         Dim acObjId As ObjectId = acBlkTblRec.AppendEntity(acCirc)
 
-                        Using acLine2 As Circle = ta.GetObject(acObjId, OpenMode.ForWrite, False, True)
-                            acLine2.Layer = My.Resources.DRANERO_BrasaNix_Vérifications
+                        Using acCirc2 As Circle = ta.GetObject(acObjId, OpenMode.ForWrite, False, True)
+                            acCirc2.Layer = My.Resources.DRANERO_BrasaNix_Vérifications
                         End Using
 
                         acObjId = acBlkTblRec.AppendEntity(acLine1)
@@ -2036,11 +2036,11 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
 
             Using lt As LayerTable = ta.GetObject(db.LayerTableId, OpenMode.ForWrite, False, True)
 
-                For Each btrId As ObjectId In lt
-                    Using btr As LayerTableRecord = ta.GetObject(btrId, OpenMode.ForWrite, False, True)
+                For Each layerId As ObjectId In lt
+                    Using acLyrTblRec As LayerTableRecord = ta.GetObject(layerId, OpenMode.ForWrite, False, True)
                         Form_DRANERO_BrasaNix.Progress_Bar_UP()
 
-                        If btr.Name = My.Resources.DRANERO_BrasaNix_Vérifications Then
+                        If acLyrTblRec.Name = My.Resources.DRANERO_BrasaNix_Vérifications Then
                             existe_calque = True
                             Exit For
                         End If
@@ -2069,10 +2069,10 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
 
         Using ta As Transaction = db.TransactionManager.StartTransaction()
             Using lt As LayerTable = ta.GetObject(db.LayerTableId, OpenMode.ForWrite, False, True)
-                For Each btrId As ObjectId In lt
+                For Each layerId As ObjectId In lt
                     Form_DRANERO_BrasaNix.Progress_Bar_UP()
 
-                    Using acLyrTblRec As LayerTableRecord = ta.GetObject(btrId, OpenMode.ForWrite, False, True)
+                    Using acLyrTblRec As LayerTableRecord = ta.GetObject(layerId, OpenMode.ForWrite, False, True)
                         If acLyrTblRec.Name = My.Resources.DRANERO_BrasaNix_Vérifications Then
                             acLyrTblRec.Erase()
                         End If
@@ -2293,7 +2293,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                 End If
 
                 'Modification de la description en fonction des variables dynamiques
-                Dim Str_nom_bloc_visiblite_bool As String = DataGridView_Nomenclature.Item("Column_Block_Dyn_Visiblite", int_i).Value
+                Dim Str_nom_bloc_visiblite As String = DataGridView_Nomenclature.Item("Column_Block_Dyn_Visiblite", int_i).Value
 
                 Dim Str_nom_bloc_att_referencecheck As String = DataGridView_Nomenclature.Item("Column_Block_Reference", int_i).Value
             Next
@@ -2707,9 +2707,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                 Using attRef As AttributeReference = br.AttributeCollection(i).GetObject(OpenMode.ForWrite, False, True)
                     If class_ini.Function_Bool_Valeur_Fichier_INI_XML("NOMENCLATURE-ATT-REFERENCE", attRef.Tag) Then
 
-                        Dim String_text As String = str_bloc_attribut_type
-
-                        attRef.TextString = String_text
+                        attRef.TextString = str_bloc_attribut_type
                         attRef.AdjustAlignment(db)
                     End If
                 End Using
@@ -2815,10 +2813,10 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                         Dim Str_Nom_Bloc_DWG As String = Nouveau_nom_bloc_dwg(db)
                         Str_nom_bloc = Str_Nom_Bloc_DWG
 
-                        Const Int_Largeur_Titre As Double = 100.0#
+                        Const int_hauteur_titre As Double = 100.0#
                         Const int_larg_colonne As Double = 500.0#
                         Const int_hauteur_ligne As Double = 130.0#
-                        Creation_DWG(db, Datagridview_Nomenclature, Bool_Quantite, Int_Largeur_Titre, int_larg_colonne, int_hauteur_ligne, Str_Nom_Bloc_DWG)
+                        Creation_DWG(db, Datagridview_Nomenclature, Bool_Quantite, int_hauteur_titre, int_larg_colonne, int_hauteur_ligne, Str_Nom_Bloc_DWG)
 
                         Using Ac_DRANERO_BLOC As New Class_DRANERO_Teigha
                             Ac_DRANERO_BLOC.Insertion_Bloc_Model_Space(db, Str_Nom_Bloc_DWG, 0, 0, Nothing, Nothing)
@@ -2838,7 +2836,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                     End If
 
                 Catch ex As Teigha.Runtime.Exception
-                    MsgBox(My.Resources.Erreur_lors_de_la_création_du_ + Chr(13) + Chr(10) + ex.Message, MsgBoxStyle.Information, My.Resources.DRANERO_BrasaNix_Erreur)
+                    MsgBox(My.Resources.Erreur_lors_de_la_création_du_ + vbCrLf + ex.Message, MsgBoxStyle.Information, My.Resources.DRANERO_BrasaNix_Erreur)
                 End Try
             Else
                 MsgBox(My.Resources.Fichier_en_cours_d_utilisation0, MsgBoxStyle.Information, "DRANERO-BrasaNix - Lecture seul")
@@ -2906,7 +2904,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
         Dim DRANERO_logiciel As New Class_Logiciel_DRANERO_Brasanix
         Using db2 As New Database(False, False)
 
-            db2.ReadDwgFile((Str_path_fichier_nomenclature_dwg.ToString), FileOpenMode.OpenForReadAndAllShare, False, "", False)
+            db2.ReadDwgFile(Str_path_fichier_nomenclature_dwg, FileOpenMode.OpenForReadAndAllShare, False, "", False)
             db.Insert(Str_Nom_bloc_nomenclature, Str_Nom_bloc_nomenclature, db2, True)
         End Using
     End Sub
@@ -3083,8 +3081,7 @@ Public Class Class_DRANERO_Nomenclature : Implements IDisposable
                                 int_Point(1) = br.Position.Y - (int_Coord_Centre_cercle(1) - br.Position.Y)
                                 int_Point(2) = 0
 
-                                Dim p As New Point3d(int_Point(0), int_Point(1), 0)
-                                br.Position = p
+                                br.Position = New Point3d(int_Point(0), int_Point(1), 0)
                             End Using
 
 

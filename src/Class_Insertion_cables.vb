@@ -523,7 +523,7 @@ Public Class Class_Insertion_cables
 
         'Calcule la longeur de toutes les balises
         For i = 0 To DataGridView_Balise.Rows.Count - 1
-            DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(123456789)
+            DataGridView_Balise.Item("Column_Balise_Long", i).Value = 123456789.0
         Next
 
         Dim int_longueur As Integer = 0
@@ -557,9 +557,9 @@ Public Class Class_Insertion_cables
                         Dim int_xpx As Double = int_x1 - int_xp
                         Dim int_ypy As Double = int_y1 - int_yp
                         ' caclul et ajouter la ongueur
-                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(Math.Abs(int_xpx) + Math.Abs(int_ypy))
+                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = Math.Abs(int_xpx) + Math.Abs(int_ypy)
                     Else
-                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = Convert.ToDouble(123456789)
+                        DataGridView_Balise.Item("Column_Balise_Long", i).Value = 123456789.0
                     End If
                 End If
 
@@ -875,9 +875,9 @@ Public Class Class_Insertion_cables
                                 Try
                                     Dim objId As ObjectId = BTR_Itr.Current 'objId : Object Identifier each object has its own ObjectId ( container).
                                     Using Ent As DBObject = Trans.GetObject(objId, OpenMode.ForRead, False, True)
-                                        Dim str2 As String = ""
+                                        Dim Str_type_objet As String = ""
                                         Try
-                                            str2 = Ent.GetType.Name ' Récupération du type d'objet en cours de récupération.
+                                            Str_type_objet = Ent.GetType.Name ' Récupération du type d'objet en cours de récupération.
                                         Catch
                                         End Try
 
@@ -922,9 +922,9 @@ Public Class Class_Insertion_cables
                                 Try
                                     Dim objId As ObjectId = BTR_Itr.Current 'objId : Object Identifier each object has its own ObjectId ( container).
                                     Using Ent As DBObject = Trans.GetObject(objId, OpenMode.ForRead, False, True)
-                                        Dim str2 As String = ""
+                                        Dim Str_type_objet As String = ""
                                         Try
-                                            str2 = Ent.GetType.Name ' Récupération du type d'objet en cours de récupération.
+                                            Str_type_objet = Ent.GetType.Name ' Récupération du type d'objet en cours de récupération.
                                         Catch
                                         End Try
 
@@ -1321,7 +1321,7 @@ Public Class Class_Insertion_cables
 
         'predre le polyline
         'ajouter lelayer 
-        Dim str_handle As ObjectId
+        Dim objId_dernier As ObjectId
         Using Trans As Transaction = DB.TransactionManager.StartTransaction
             Using BT_TR As BlockTable = DB.BlockTableId.GetObject(OpenMode.ForWrite)  'Récupération de la caste à utiliser dans le parcours des objets du document.
 
@@ -1331,11 +1331,11 @@ Public Class Class_Insertion_cables
                         While BTR_Itr.MoveNext
                             Form_DRANERO_BrasaNix.Progress_Bar_UP()
                             Try
-                                ' After this loop str_handle holds the last entity enumerated in
+                                ' After this loop objId_dernier holds the last entity enumerated in
                                 ' model space. The step below relies on the exploded geometry
                                 ' being the most recently appended entity.
-                                str_handle = BTR_Itr.Current 'objId : Object Identifier each object has its own ObjectId ( container).
-                                Using Ent As DBObject = Trans.GetObject(str_handle, OpenMode.ForWrite, False, True)
+                                objId_dernier = BTR_Itr.Current 'objId : Object Identifier each object has its own ObjectId ( container).
+                                Using Ent As DBObject = Trans.GetObject(objId_dernier, OpenMode.ForWrite, False, True)
 
 
                                 End Using
@@ -1347,7 +1347,7 @@ Public Class Class_Insertion_cables
                         '
                         'OBtent le Polyline avec son Handle
                         '
-                        Using Ent As DBObject = Trans.GetObject(str_handle, OpenMode.ForWrite, False, True)
+                        Using Ent As DBObject = Trans.GetObject(objId_dernier, OpenMode.ForWrite, False, True)
                             'SI C'EST UN POLYLINE ON MODIFIE
                             Dim str As String = ""
                             Try
@@ -1362,7 +1362,7 @@ Public Class Class_Insertion_cables
                                 Pline.Color = Color.FromColorIndex(ColorMethod.ByAci, Str_color)
 
                                 Try
-                                    Ajouter_bloc_a_un_groupe(DB, Str_nom_groupe, str_handle)
+                                    Ajouter_bloc_a_un_groupe(DB, Str_nom_groupe, objId_dernier)
 
                                 Catch
                                 End Try
@@ -1428,8 +1428,8 @@ Public Class Class_Insertion_cables
                             Dim My_objid_list = objgroup.GetAllEntityIds()
                             'VERIFIER SI C'EST LE BON BLOC
                             For i = 0 To UBound(My_objid_list)
-                                Dim mysesidfd As String = My_objid_list(i).handle.ToString
-                                If str_handel = mysesidfd Then
+                                Dim str_handle_bloc_dans_groupe As String = My_objid_list(i).handle.ToString
+                                If str_handel = str_handle_bloc_dans_groupe Then
                                     'si c'est le bon bloc actualise tout les sous repères
                                     For z = 0 To UBound(My_objid_list)
                                         Maj_Repere_Sous_etiquette(db, Int_Row, DataGridView_Cables, My_objid_list(z).handle.ToString)
@@ -1577,8 +1577,8 @@ Public Class Class_Insertion_cables
                             Dim My_objid_list = objgroup.GetAllEntityIds()
                             'VERIFIER SI C'EST LE BON BLOC
                             For i = 0 To UBound(My_objid_list)
-                                Dim mysesidfd As String = My_objid_list(i).handle.ToString
-                                If str_handel = mysesidfd Then
+                                Dim str_handle_bloc_dans_groupe As String = My_objid_list(i).handle.ToString
+                                If str_handel = str_handle_bloc_dans_groupe Then
                                     'si c'est le bon bloc actualise tout les sous repères
                                     For z = 0 To UBound(My_objid_list)
                                         'VERIFIE SI C'EST BIEN UN BLOCK ET SI C'EST LA SOUS ETIQUETTE A SUPPRIMERR
@@ -2249,8 +2249,7 @@ Public Class Class_Insertion_cables
 
                                             End Using
 
-                                            Dim point As New Point3d(Double_x, Double_y, Double_z)
-                                            Position_bloc_DYNAMIQUE_suviant_handle = point
+                                            Position_bloc_DYNAMIQUE_suviant_handle = New Point3d(Double_x, Double_y, Double_z)
                                             Exit Function
                                         End Using
                                     End If
@@ -2378,10 +2377,10 @@ Public Class Class_Insertion_cables
                                     If Not str_nom = My_objid_list(z).handle.ToString Then
                                         If Not str_nom = "" Then
                                             If str_nom.Contains("BLOC :") Then
-                                                Dim str_handle_bloc_existe As Boolean = False
+                                                Dim bool_handle_bloc_existe As Boolean = False
                                                 For i = 0 To TreeView_Liste.Nodes("BLOCS").Nodes.Count - 1
                                                     If TreeView_Liste.Nodes("BLOCS").Nodes.Item(i).Name = My_objid_list(z).handle.ToString Then
-                                                        str_handle_bloc_existe = True
+                                                        bool_handle_bloc_existe = True
                                                         Exit For
                                                     End If
                                                 Next
@@ -2389,7 +2388,7 @@ Public Class Class_Insertion_cables
                                                 ' neither listed nor counted again. Calling this for
                                                 ' several groups therefore does not double the power
                                                 ' quantities. Texts are not checked and can repeat.
-                                                If str_handle_bloc_existe = False Then
+                                                If bool_handle_bloc_existe = False Then
 
                                                     TreeView_Liste.Nodes("BLOCS").Nodes.Add(My_objid_list(z).handle.ToString, str_nom)
                                                     'AJOUTE LE NOM DE BLOC DANS LE CALCUL DE PUISSSANCE

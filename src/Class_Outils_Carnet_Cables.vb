@@ -289,8 +289,8 @@ Public Class Class_Outils_Carnet_Cables
         ' The number is held as a string and still used in arithmetic and in the "> 24" test
         ' through VB implicit conversion. Its text form is what goes into the mark.
         Dim Str_NUmero As String = My_Form_Repere.NumericUpDown_Position_1.Value
-        Dim Reconstruire_repere, v_repere_0 As String
-        Reconstruire_repere = ""
+        Dim Str_armoire_en_cours, Str_armoire_ligne As String
+        Str_armoire_en_cours = ""
         'Pour toutes les lignes du datagridview
         For i = 0 To DataGridView_Carnet_Cables.Rows.Count - 1
 
@@ -305,17 +305,17 @@ Public Class Class_Outils_Carnet_Cables
             Next
 
             If bool_trouver Then
-                v_repere_0 = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
+                Str_armoire_ligne = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
                 ' Column_Puissance is read as an Integer and used here as the number of marks to
                 ' generate for the row, not as a power value.
                 Dim int_quantitee As Integer = DataGridView_Carnet_Cables.Item("Column_Puissance", i).Value
 
-                ' Reconstruire_repere holds the cabinet of the previous selected row. The letter and
+                ' Str_armoire_en_cours holds the cabinet of the previous selected row. The letter and
                 ' number carry on within a cabinet and restart at A-1 when the cabinet changes.
-                If Reconstruire_repere = "" Then
-                    Reconstruire_repere = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
-                ElseIf Not v_repere_0 = Reconstruire_repere Then
-                    Reconstruire_repere = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
+                If Str_armoire_en_cours = "" Then
+                    Str_armoire_en_cours = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
+                ElseIf Not Str_armoire_ligne = Str_armoire_en_cours Then
+                    Str_armoire_en_cours = DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value
                     Str_lettre = "A"
                     Str_NUmero = 1
                 End If
@@ -336,7 +336,7 @@ Public Class Class_Outils_Carnet_Cables
                     If Not My_Form_Repere.RadioButton_reperage_type_1.Checked Then
                         Str_new_repere = My_Form_Repere.TextBox_repererage.Text & Str_lettre & "-" & Str_NUmero
                     Else
-                        Str_new_repere = Reconstruire_repere & "-" & Str_lettre & "-" & Str_NUmero
+                        Str_new_repere = Str_armoire_en_cours & "-" & Str_lettre & "-" & Str_NUmero
                     End If
 
                     Str_NUmero = Str_NUmero + 1
@@ -419,13 +419,13 @@ Public Class Class_Outils_Carnet_Cables
             Exit Sub
         End If
 
-        Dim v0 As String = ""
-        Dim v1 As String = ""
-        Dim v2 As Integer = 0
+        Dim str_lettre_val1 As String = ""
+        Dim str_lettre_val2 As String = ""
+        Dim int_numero_val1 As Integer = 0
         ' The counter starts one below the typed value so that the first increment yields the
         ' typed value. Typing 5 numbers the first processed row 005, the next 006; an empty box
         ' counts as 0.
-        Dim v3 As String = Val(My_Form_Repere.TextBox_Incrementé_2.Text) - 1
+        Dim str_numero_val2 As String = Val(My_Form_Repere.TextBox_Incrementé_2.Text) - 1
 
         'Pour toutes les lignes des cellules sélectionnées du datagridview, une fois chacune et dans l'ordre du tri
         For Each i As Integer In DataGridView_Carnet_Cables.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct.OrderBy(Function(r) r).ToList
@@ -437,25 +437,25 @@ Public Class Class_Outils_Carnet_Cables
             If My_Form_Repere.RadioButton_Lettre_calque.Checked = True Then
                 Using Class_insertion_cables_carnet_cable As New Class_Insertion_cables
                     ' In layer mode the first part comes from the block's layer through
-                    ' Lettre_layer and does not increment. v0 is updated only so that a later
+                    ' Lettre_layer and does not increment. str_lettre_val1 is updated only so that a later
                     ' letter increment would continue from it.
                     tmp_lettre = Class_insertion_cables_carnet_cable.Lettre_layer(DB, DataGridView_Carnet_Cables.Item("Column_Calque", i).Value)
-                    v0 = tmp_lettre
+                    str_lettre_val1 = tmp_lettre
                 End Using
             Else
                 '----------------------------------------------------------------------------------------------------
                 'Si lettre vers lettre, incrementer une lettre à partir de la lettre dans la première case
                 '----------------------------------------------------------------------------------------------------
                 If My_Form_Repere.RadioButton_val1_lettre.Checked = True Then
-                    ' The letter state v0 carries over between rows. With an empty start the
+                    ' The letter state str_lettre_val1 carries over between rows. With an empty start the
                     ' first row gets "A", then "B", and so on.
-                    tmp_lettre = IncrementString(v0)
-                    v0 = tmp_lettre
+                    tmp_lettre = IncrementString(str_lettre_val1)
+                    str_lettre_val1 = tmp_lettre
                 ElseIf My_Form_Repere.RadioButton_val1_numero.Checked = True Then
                     ' The numeric first part starts from 0 on every call, so the first processed
                     ' row gets 1.
-                    tmp_lettre = v2 + 1
-                    v2 = tmp_lettre
+                    tmp_lettre = int_numero_val1 + 1
+                    int_numero_val1 = tmp_lettre
                 Else
                     tmp_lettre = ""
                 End If
@@ -466,11 +466,11 @@ Public Class Class_Outils_Carnet_Cables
             '----------------------------------------------------------------------------------------------------
             Dim tmp_lettre1 As String = ""
             If My_Form_Repere.RadioButton_val2_lettre.Checked = True Then
-                tmp_lettre1 = IncrementString(v1)
-                v1 = tmp_lettre1
+                tmp_lettre1 = IncrementString(str_lettre_val2)
+                str_lettre_val2 = tmp_lettre1
             ElseIf My_Form_Repere.RadioButton_val2_numero.Checked = True Then
-                tmp_lettre1 = v3 + 1
-                v3 = tmp_lettre1
+                tmp_lettre1 = str_numero_val2 + 1
+                str_numero_val2 = tmp_lettre1
             Else
                 tmp_lettre1 = ""
             End If
@@ -969,13 +969,13 @@ Public Class Class_Outils_Carnet_Cables
                 Using b As BlockTable = CType(db.BlockTableId.GetObject(OpenMode.ForRead), BlockTable)
 
 
-                    Dim int_btr_modele As ObjectId = b.Item(str_Titre)
+                    Dim id_btr_modele As ObjectId = b.Item(str_Titre)
 
                     ' Row k goes at y = -115 - 50 * k. The first row is at -115 and the third at
                     ' -215.
-                    Dim btrId1 As Point3d = New Point3d(0.0, -int_hauteur_titre - int_hauteur_ligne * incrementation_ligne, Convert.ToDouble(0))
+                    Dim point_insertion As Point3d = New Point3d(0.0, -int_hauteur_titre - int_hauteur_ligne * incrementation_ligne, 0.0)
 
-                    Using bloc As BlockReference = New BlockReference(btrId1, int_btr_modele)
+                    Using bloc As BlockReference = New BlockReference(point_insertion, id_btr_modele)
                         'On ajoute la nouvelle référence dans le bloc
                         Dim _IdBlocComptage = btr.AppendEntity(bloc)
 
@@ -997,30 +997,30 @@ Public Class Class_Outils_Carnet_Cables
                                     ' again. The handle and mark are written without recomputing
                                     ' alignment.
                                     If AttRef.Tag = "HANDLE" Then
-                                        CType(AttRef, DBText).TextString = Str_Handle
+                                        AttRef.TextString = Str_Handle
                                     ElseIf AttRef.Tag = "REPERE" Then
-                                        CType(AttRef, DBText).TextString = Str_Repere
+                                        AttRef.TextString = Str_Repere
                                     ElseIf AttRef.Tag = "SECTION" Then
-                                        CType(AttRef, DBText).TextString = Str_Section
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Section
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "TENANT" Then
-                                        CType(AttRef, DBText).TextString = Str_Tenant
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Tenant
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "DESCRIPTION" Then
-                                        CType(AttRef, DBText).TextString = Str_Description
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Description
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "TYPE_CABLE" Then
-                                        CType(AttRef, DBText).TextString = Str_Type
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Type
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "LONGUEUR" Then
-                                        CType(AttRef, DBText).TextString = Str_Longueur
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Longueur
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "PUISSANCE" Then
-                                        CType(AttRef, DBText).TextString = Str_Puissance
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Puissance
+                                        AttRef.AdjustAlignment(db)
                                     ElseIf AttRef.Tag = "DISJONCTEUR" Then
-                                        CType(AttRef, DBText).TextString = Str_Repere_disjoncteur
-                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                        AttRef.TextString = Str_Repere_disjoncteur
+                                        AttRef.AdjustAlignment(db)
                                     End If
 
                                 End Using
@@ -1179,7 +1179,7 @@ Exit_loop:
                                                                 Using AttRef As AttributeReference = composite_block.AttributeCollection.Item(j).GetObject(OpenMode.ForWrite, False, True)
 
                                                                     If AttRef.Tag = "HANDLE" Then
-                                                                        Str_Handle = CType(AttRef, DBText).TextString
+                                                                        Str_Handle = AttRef.TextString
 
                                                                         Exit For
                                                                     End If
@@ -1231,28 +1231,28 @@ Exit_loop:
                                                                     ' HANDLE is not written here, so a row reference
                                                                     ' stays tied to the same block.
                                                                     If AttRef.Tag = "REPERE" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Repere
+                                                                        AttRef.TextString = Str_Repere
                                                                     ElseIf AttRef.Tag = "SECTION" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Section
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Section
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "TENANT" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Tenant
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Tenant
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "DESCRIPTION" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Description
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Description
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "TYPE_CABLE" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Type
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Type
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "LONGUEUR" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Longueur
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Longueur
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "PUISSANCE" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Puissance
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Puissance
+                                                                        AttRef.AdjustAlignment(db)
                                                                     ElseIf AttRef.Tag = "DISJONCTEUR" Then
-                                                                        CType(AttRef, DBText).TextString = Str_Repere_disjoncteur
-                                                                        CType(AttRef, DBText).AdjustAlignment(db)
+                                                                        AttRef.TextString = Str_Repere_disjoncteur
+                                                                        AttRef.AdjustAlignment(db)
                                                                     End If
 
                                                                 End Using
@@ -1299,14 +1299,14 @@ Exit_loop:
             Using b As BlockTable = CType(db.BlockTableId.GetObject(OpenMode.ForRead), BlockTable)
 
 
-                Dim int_btr_modele As ObjectId = b.Item(str_a_inserer)
+                Dim id_btr_modele As ObjectId = b.Item(str_a_inserer)
 
-                Dim btrId1 As Point3d = New Point3d(0.0, 0.0, Convert.ToDouble(0))
-                Dim displacementMatrix As Matrix3d = Matrix3d.Displacement(btrId1.GetAsVector())
+                Dim point_insertion As Point3d = New Point3d(0.0, 0.0, 0.0)
+                Dim displacementMatrix As Matrix3d = Matrix3d.Displacement(point_insertion.GetAsVector())
 
                 ' The title reference is added straight into the new schedule definition, not into
                 ' model space.
-                Using bloc As BlockReference = New BlockReference(btrId1, int_btr_modele)
+                Using bloc As BlockReference = New BlockReference(point_insertion, id_btr_modele)
                     'On ajoute la nouvelle référence dans le bloc
                     btr.AppendEntity(bloc)
 
@@ -1434,10 +1434,10 @@ Exit_loop:
                                             ' matches every block, because the containment test
                                             ' then returns 1.
                                             For i = 0 To DataGridView_Liste_variable.RowCount - 1
-                                                Dim tmp As String = DataGridView_Liste_variable.Item("Column_Name", i).Value
-                                                Dim T1 As Integer
-                                                T1 = InStr(name_block, tmp)
-                                                If T1 > 0 Then
+                                                Dim Str_Name_bloc_dranero As String = DataGridView_Liste_variable.Item("Column_Name", i).Value
+                                                Dim int_similariter As Integer
+                                                int_similariter = InStr(name_block, Str_Name_bloc_dranero)
+                                                If int_similariter > 0 Then
                                                     Importer_Attribut_dans_datagridview(ObjId, DataGridView_Carnet_Cables, DataGridView_Liste_variable, name_block, Bool_sans_repere_vide)
                                                     ' The block is imported once, at the first matching
                                                     ' mapping row. Without the Exit For one block would
@@ -1516,7 +1516,7 @@ Exit_loop:
                                 ' name contains the listed name. The first applicable row per
                                 ' attribute decides.
                                 If AttRef.Tag = Str_Atributes_dranero And int_similariter > 0 Then
-                                    Dim Str_Repere_verification As String = CType(AttRef, DBText).TextString
+                                    Dim Str_Repere_verification As String = AttRef.TextString
                                     If Str_Repere_verification = Nothing Then
                                         Str_Repere_verification = ""
                                     End If
@@ -1565,7 +1565,7 @@ Exit_loop:
 
                         Dim int_similariter = InStr(Str_Name_bloc, Str_Name_bloc_dranero)
                         If AttRef.Tag = Str_Atributes_dranero And int_similariter > 0 Then
-                            Dim Str_Repere_verification As String = CType(AttRef, DBText).TextString
+                            Dim Str_Repere_verification As String = AttRef.TextString
                             If Str_Repere_verification = Nothing Then
                                 Str_Repere_verification = ""
                             End If
@@ -2004,40 +2004,40 @@ Exit_loop:
                         Dim int_similariter = InStr(Str_name_block, Str_Name_bloc_dranero)
                         If AttRef.Tag = Str_Atributes_dranero And int_similariter > 0 Then
                             If Str_Liste_dranero = "Repère câble" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Reperer", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Reperer", Int_row).Value
                             ElseIf Str_Liste_dranero = "Section câble" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Section", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Section", Int_row).Value
                             ElseIf Str_Liste_dranero = "Type de câble" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Type", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Type", Int_row).Value
                             ElseIf Str_Liste_dranero = "Repère Disjoncteur" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Repere_disjoncteur", Int_row).Value
                             ElseIf Str_Liste_dranero = "Tenant" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Armoire", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Armoire", Int_row).Value
                             ElseIf Str_Liste_dranero = "Description" Then
                                 Dim Class_Texte_description As New Class_Outils
                                 ' The description cell is passed to the helper with index 1, 2 or
                                 ' 3, one per attribute line. The comment attributes get the same
                                 ' treatment further down.
-                                CType(AttRef, DBText).TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 1)
+                                AttRef.TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 1)
                             ElseIf Str_Liste_dranero = "Description2" Then
                                 Dim Class_Texte_description As New Class_Outils
-                                CType(AttRef, DBText).TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 2)
+                                AttRef.TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 2)
                             ElseIf Str_Liste_dranero = "Description3" Then
                                 Dim Class_Texte_description As New Class_Outils
-                                CType(AttRef, DBText).TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 3)
+                                AttRef.TextString = Class_Texte_description.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Description", Int_row).Value, 3)
                             ElseIf Str_Liste_dranero = "Commentaire" Then
                                 Dim Class_Texte_commentaire As New Class_Outils
-                                CType(AttRef, DBText).TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 1)
+                                AttRef.TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 1)
                             ElseIf Str_Liste_dranero = "Commentaire2" Then
                                 Dim Class_Texte_commentaire As New Class_Outils
-                                CType(AttRef, DBText).TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 2)
+                                AttRef.TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 2)
                             ElseIf Str_Liste_dranero = "Commentaire3" Then
                                 Dim Class_Texte_commentaire As New Class_Outils
-                                CType(AttRef, DBText).TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 3)
+                                AttRef.TextString = Class_Texte_commentaire.Couper_Texte_en_3_en_fonction_hastag(DataGridView_Carnet_Cables.Item("Column_Commentaire", Int_row).Value, 3)
                             ElseIf Str_Liste_dranero = "Longueur" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Longueur", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Longueur", Int_row).Value
                             ElseIf Str_Liste_dranero = "Puissance" Then
-                                CType(AttRef, DBText).TextString = DataGridView_Carnet_Cables.Item("Column_Puissance", Int_row).Value
+                                AttRef.TextString = DataGridView_Carnet_Cables.Item("Column_Puissance", Int_row).Value
 
                             ElseIf Str_Liste_dranero = "DRANERO-Texte1" Then
 
@@ -2050,7 +2050,7 @@ Exit_loop:
                             End If
                             ' Alignment is recomputed after every mapped tag, including the text
                             ' tags that write nothing.
-                            CType(AttRef, DBText).AdjustAlignment(db)
+                            AttRef.AdjustAlignment(db)
                             ' Only the first applicable mapping row writes to an attribute,
                             ' matching the import rule.
                             Exit For
