@@ -14,7 +14,7 @@ Public Class Dialog_Reperer_attributs
     ''' CheckedChanged fires on both the button being cleared and the one being set. Exemple may run
     ''' twice per click, which does no harm because it only reads state.
     ''' </summary>
-    Private Sub RadioButton_numero_Prot_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_val1_numero.CheckedChanged
+    Private Sub RadioButton_val1_numero_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_val1_numero.CheckedChanged
         Exemple()
 
     End Sub
@@ -138,12 +138,12 @@ Public Class Dialog_Reperer_attributs
     End Sub
 
 
-    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Incrementé_2.KeyPress
+    Private Sub TextBox_Incrementé_2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox_Incrementé_2.KeyPress
         ' Blocks any typed key that is not a digit, but lets control keys such as Backspace
         ' through, so the "+ 1" in Exemple gets numeric text.
         e.Handled = Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar)
     End Sub
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Lettre_calque.CheckedChanged
+    Private Sub RadioButton_Lettre_calque_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Lettre_calque.CheckedChanged
 
     End Sub
 End Class

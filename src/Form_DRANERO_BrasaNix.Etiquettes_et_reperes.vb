@@ -324,15 +324,15 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                         For i = 0 To DataGridView_Carnet_Cables.SelectedCells.Count - 1
 
-                            ' column_index holds the selected cell's row index. A row with several
+                            ' Int_ligne holds the selected cell's row index. A row with several
                             ' selected cells is computed and written once per cell.
-                            Dim column_index As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
+                            Dim Int_ligne As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
 
                             Using Unique_Class_Insertion_cables As New Class_Insertion_cables
 
                                 Using Unique_Form_Informations_groupe As New Form_Informations_groupe
 
-                                    Unique_Form_Informations_groupe.Load_Informations_pour_maj_all_puissance(db, DataGridView_Carnet_Cables, column_index)
+                                    Unique_Form_Informations_groupe.Load_Informations_pour_maj_all_puissance(db, DataGridView_Carnet_Cables, Int_ligne)
 
                                     ' The two status texts are stored as they are. Any other
                                     ' result gets a watt suffix, so "1500" becomes "1500W".
@@ -340,13 +340,13 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                                         Case "Erreur calcul"
 
-                                            DataGridView_Carnet_Cables.Item("Column_Puissance", column_index).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text
+                                            DataGridView_Carnet_Cables.Item("Column_Puissance", Int_ligne).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text
 
                                         Case "Aucune info."
-                                            DataGridView_Carnet_Cables.Item("Column_Puissance", column_index).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text
+                                            DataGridView_Carnet_Cables.Item("Column_Puissance", Int_ligne).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text
 
                                         Case Else
-                                            DataGridView_Carnet_Cables.Item("Column_Puissance", column_index).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text & "W"
+                                            DataGridView_Carnet_Cables.Item("Column_Puissance", Int_ligne).Value = Unique_Form_Informations_groupe.TextBox_Info_puissance.Text & "W"
 
                                     End Select
 
@@ -398,15 +398,15 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                         For i = 0 To DataGridView_Carnet_Cables.SelectedCells.Count - 1
 
-                            ' column_index holds the selected cell's row index. A row with several
+                            ' Int_ligne holds the selected cell's row index. A row with several
                             ' selected cells is handled once per cell.
-                            Dim column_index As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
+                            Dim Int_ligne As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
 
                             Using Unique_Class_Insertion_cables As New Class_Insertion_cables
 
                                 Using Unique_Form_Informations_groupe = New Form_Informations_groupe
 
-                                    Unique_Form_Informations_groupe.Load_Informations(db, DataGridView_Carnet_Cables, column_index)
+                                    Unique_Form_Informations_groupe.Load_Informations(db, DataGridView_Carnet_Cables, Int_ligne)
                                     Unique_Form_Informations_groupe.Parametre_ouverture_form()
 
                                     Dim Longueur As String = ""
@@ -420,9 +420,9 @@ Partial Public Class Form_DRANERO_BrasaNix
                                     ' "Erreur calcul" is stored as it is. Any other value gets a
                                     ' metre suffix, so "12.5" becomes "12.5m".
                                     If Longueur = "Erreur calcul" Then
-                                        DataGridView_Carnet_Cables.Item("Column_Longueur", column_index).Value = Longueur
+                                        DataGridView_Carnet_Cables.Item("Column_Longueur", Int_ligne).Value = Longueur
                                     Else
-                                        DataGridView_Carnet_Cables.Item("Column_Longueur", column_index).Value = Longueur & "m"
+                                        DataGridView_Carnet_Cables.Item("Column_Longueur", Int_ligne).Value = Longueur & "m"
                                     End If
 
                                 End Using
@@ -517,16 +517,16 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                     Using Class_Insertion_cable As New Class_Insertion_cables
 
-                        Dim column_index As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
+                        Dim Int_ligne As Integer = DataGridView_Carnet_Cables.SelectedCells.Item(i).RowIndex
 
                         Dim my_form_info_groupe As New Form_Informations_groupe
                         ' The block grid is cleared before Load_Informations, so blocks from a
                         ' previously handled row are not chained into this cable.
                         DataGridView_Blocs.Rows.Clear()
-                        my_form_info_groupe.Load_Informations(db, DataGridView_Carnet_Cables, column_index)
+                        my_form_info_groupe.Load_Informations(db, DataGridView_Carnet_Cables, Int_ligne)
                         my_form_info_groupe.Dispose()
 
-                        Dim groupe_selectionner As String = Class_Insertion_cable.Nom_du_groupe_de_letiquette(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", column_index).Value, String))
+                        Dim groupe_selectionner As String = Class_Insertion_cable.Nom_du_groupe_de_letiquette(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", Int_ligne).Value, String))
 
                         ' A group that already has its cable is skipped; the other selected rows go on.
                         If Class_Insertion_cable.Bool_verifier_si_cable_dans_groupe(db, groupe_selectionner) = True Then
@@ -538,7 +538,7 @@ Partial Public Class Form_DRANERO_BrasaNix
 
                         ' One colour, read from the label's block, is used for every segment of
                         ' this cable.
-                        Couleur_cable = Class_Insertion_cable.Color_bloc_suviant_handle(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", column_index).Value, String))
+                        Couleur_cable = Class_Insertion_cable.Color_bloc_suviant_handle(db, CType(DataGridView_Carnet_Cables.Item("Column_Handel", Int_ligne).Value, String))
 
                         ' Blocks are joined pairwise in row order, t to t+1, so n blocks give n-1
                         ' segments. For example, A, B, C gives A-B and B-C. With fewer than two
@@ -630,12 +630,12 @@ Partial Public Class Form_DRANERO_BrasaNix
 
     End Sub
 
-    Private Sub Label8_Click(sender As Object, e As EventArgs) Handles Label80.Click
+    Private Sub Label80_Click(sender As Object, e As EventArgs) Handles Label80.Click
 
 
     End Sub
 
-    Private Sub Label16_Click(sender As Object, e As EventArgs) Handles Label160.Click
+    Private Sub Label160_Click(sender As Object, e As EventArgs) Handles Label160.Click
 
 
     End Sub

@@ -7,7 +7,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     ''' first child node, and clears all other rows. The tab is switched even when no row matches or
     ''' the node is not a group.
     ''' </summary>
-    Private Sub ModifierEtiquetteCircuitToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformationGroupeToolStripMenuItem.Click
+    Private Sub InformationGroupeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InformationGroupeToolStripMenuItem.Click
         If TreeView_Liste.SelectedNode IsNot Nothing Then
             Dim Name_treeview As String = TreeView_Liste.SelectedNode.Name
             ' The tab is shown first: a grid shown for the first time resets its current cell.
@@ -388,7 +388,7 @@ Partial Public Class Form_DRANERO_BrasaNix
     '=======================================================================
     '=======================================================================
 
-    Private Sub ToolStripMenuItem7_Click_1(sender As Object, e As EventArgs) Handles ToolStripMenuItem_effacer_sous_etiquette.Click
+    Private Sub ToolStripMenuItem_effacer_sous_etiquette_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem_effacer_sous_etiquette.Click
         If Bool_Open_dwg = True Then
             Dim My_form_inserer_bloc As New Form_Inserer_Bloc
             Paramétrer_form_effacer_sous_etiquettes(My_form_inserer_bloc)

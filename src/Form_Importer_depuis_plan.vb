@@ -68,8 +68,8 @@ Public Class Form_Importer_depuis_plan
                 myTD.Open_Lite_DWG_Database(myDB_import, OpenFileDialog_DWG.FileName)
             End Using
 
-            Using virgule_compatible As New Class_Outils_Carnet_Cables()
-                virgule_compatible.Creation_Carnet_cable(myDB_import, Me.DataGridView_Carnet_Cables, False, Nothing, True)
+            Using Class_carnet As New Class_Outils_Carnet_Cables()
+                Class_carnet.Creation_Carnet_cable(myDB_import, Me.DataGridView_Carnet_Cables, False, Nothing, True)
             End Using
 
             ' The grid is filled from myDB_import before the database is passed to Arret_Teigha,
@@ -155,7 +155,7 @@ Public Class Form_Importer_depuis_plan
     ''' Rows are only hidden here. Rows hidden by an earlier filter stay hidden until Button2 shows
     ''' them all.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button_Masquer_texte.Click
+    Private Sub Button_Masquer_texte_Click(sender As Object, e As EventArgs) Handles Button_Masquer_texte.Click
         Dim Chaine_str = Me.ComboBox_Liste_tenant.Text
         For i = 0 To Me.DataGridView_Carnet_Cables.RowCount - 1
             If Not (Me.DataGridView_Carnet_Cables.Item("Column_Armoire", i).Value = Chaine_str) Then
@@ -220,7 +220,7 @@ Public Class Form_Importer_depuis_plan
     ''' A Yes answer still cancels the close and hides the form. The grid and tenant list are
     ''' emptied so the next import starts blank on the same instance.
     ''' </summary>
-    Private Sub Form_Import_Depuis_Plan_Dimplantations_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub Form_Importer_depuis_plan_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If MsgBox("Etes vous sur de vouloir fermer ?", MsgBoxStyle.YesNo, "DRANERO-BrasaNix") = MsgBoxResult.No Then
             e.Cancel = True
         Else
@@ -241,7 +241,7 @@ Public Class Form_Importer_depuis_plan
         InitializeComponent()
 
     End Sub
-    Private Sub Form_Import_Depuis_Plan_Dimplantations_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub Form_Importer_depuis_plan_Load(sender As Object, e As EventArgs) Handles Me.Load
     End Sub
 
     Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles Button1.Click

@@ -4,8 +4,8 @@ Public Class Form_Selectionner_blocs
     ''' </summary>
     ''' <param name="MyDatabase"></param>
     Public Sub Load_DB(ByVal MyDatabase As Teigha.DatabaseServices.Database)
-        Using k As Class_DRANERO_Nomenclature = New Class_DRANERO_Nomenclature
-            k.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, MyDatabase)
+        Using DRANERO_nomenclature As Class_DRANERO_Nomenclature = New Class_DRANERO_Nomenclature
+            DRANERO_nomenclature.Liste_Blocks_BD_dans_Checklistbox(CheckedListBox_liste_bloc, MyDatabase)
         End Using
     End Sub
     ''' <summary>
